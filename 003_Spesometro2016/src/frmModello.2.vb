@@ -9,27 +9,27 @@ Partial Public Class frmModello
     ''' Each two-letter record type has its own adapter and dataset pair, so their fills and updates
     ''' stay separate.
     ''' </summary>
-    Private daBL As New OleDb.OleDbDataAdapter
+    Private daBL As New ADODB.OleDbDataAdapter
     Private dsBL As New DataSet
-    Private daDF As New OleDb.OleDbDataAdapter
+    Private daDF As New ADODB.OleDbDataAdapter
     Private dsDF As New DataSet
-    Private daFA As New OleDb.OleDbDataAdapter
+    Private daFA As New ADODB.OleDbDataAdapter
     Private dsFA As New DataSet
-    Private daFE As New OleDb.OleDbDataAdapter
+    Private daFE As New ADODB.OleDbDataAdapter
     Private dsFE As New DataSet
-    Private daFN As New OleDb.OleDbDataAdapter
+    Private daFN As New ADODB.OleDbDataAdapter
     Private dsFN As New DataSet
-    Private daFR As New OleDb.OleDbDataAdapter
+    Private daFR As New ADODB.OleDbDataAdapter
     Private dsFR As New DataSet
-    Private daNE As New OleDb.OleDbDataAdapter
+    Private daNE As New ADODB.OleDbDataAdapter
     Private dsNE As New DataSet
-    Private daNR As New OleDb.OleDbDataAdapter
+    Private daNR As New ADODB.OleDbDataAdapter
     Private dsNR As New DataSet
-    Private daSA As New OleDb.OleDbDataAdapter
+    Private daSA As New ADODB.OleDbDataAdapter
     Private dsSA As New DataSet
-    Private daSE As New OleDb.OleDbDataAdapter
+    Private daSE As New ADODB.OleDbDataAdapter
     Private dsSE As New DataSet
-    Private daTU As New OleDb.OleDbDataAdapter
+    Private daTU As New ADODB.OleDbDataAdapter
     Private dsTU As New DataSet
 
     Public Sub New()

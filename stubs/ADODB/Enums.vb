@@ -1,0 +1,36 @@
+' Stand-in for the ADODB (ActiveX Data Objects) enumerations that the program passes, with ADO's values.
+Namespace ADODB
+
+    Public Enum CursorTypeEnum
+        adOpenUnspecified = -1
+        adOpenForwardOnly = 0
+        adOpenKeyset = 1
+        adOpenDynamic = 2
+        adOpenStatic = 3
+    End Enum
+
+    Public Enum LockTypeEnum
+        adLockUnspecified = -1
+        adLockReadOnly = 1
+        adLockOptimistic = 3
+    End Enum
+
+    Public Enum CursorLocationEnum
+        adUseServer = 2
+    End Enum
+
+    Public Enum ObjectStateEnum
+        adStateClosed = 0
+        adStateOpen = 1
+    End Enum
+
+    Public Enum DataTypeEnum
+        adInteger = 3
+        adVarWChar = 202
+    End Enum
+
+    Public Enum ParameterDirectionEnum
+        adParamInput = 1
+    End Enum
+
+End Namespace
