@@ -53,7 +53,8 @@ Partial Public Class clsModelloComunicazione2016
         PDFDoc.SetLicenseData("ExampleLicensee", "LICENSE-KEY-PLACEHOLDER")
 
         ' This must come after PathModelli is assigned, since the path is built from it.
-        PDFDoc.Open(PathModelli & "\1.pdf", "")
+        ModelliPresenti = ControlloEsistezaModelli()
+        If ModelliPresenti Then PDFDoc.Open(PathModelli & "\1.pdf", "")
         FormB = New frmAgg
         FormB.PBar.Maximum = 100
         ' FormP must implement IWin32Window, or the cast throws.

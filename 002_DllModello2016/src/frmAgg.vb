@@ -1,6 +1,6 @@
 ''' <summary>
 ''' Callers update PBar and lblAgg directly; this part adds no behaviour.
 ''' </summary>
-Public Class frmAgg
+Partial Public Class frmAgg
 
 End Class

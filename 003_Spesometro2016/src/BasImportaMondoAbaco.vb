@@ -4,19 +4,19 @@ Imports Spesometro2016.basModulo
 Imports Janus.Windows.GridEX
 Imports MondoAbacoGestioneErrore.basGestioneErrore
 
-Partial Module basImportaMondoAbaco
+Partial Module basImportaZallaFen
 
     ''' <summary>
     ''' Fills six report grids in turn: domestic issued invoices (FE), received invoices (FR),
     ''' issued notes (NE), received notes (NR), foreign issued invoices (FN) and foreign received
-    ''' notes (SE). Nothing runs unless ApriDBMondoAbaco returns True.
+    ''' notes (SE). Nothing runs unless ApriDBMondoJalvevio returns True.
     ''' </summary>
     Private Sub ImportaDettagliato()
         ' Any run-time error jumps to the handler at the end. Unless GestioneERRORE answers "N",
         ' execution resumes at the statement after the one that failed, so a bad record does not
         ' by itself stop the import.
         On Error GoTo errImportaDettagliato
-        If ApriDBMondoAbaco() Then
+        If ApriDBMondoJalvevio() Then
             Dim rstVEN As New Recordset
             Dim rstANA As New Recordset
             Dim rstNZI As New Recordset
@@ -61,7 +61,7 @@ Partial Module basImportaMondoAbaco
             ' year. A keyset cursor is needed so that RecordCount returns a real count; a
             ' forward-only cursor would report -1.
             rstVEN.Open("SELECT * FROM TESTATEDOC WHERE CODICEAZ=" & CLng(CodAnaAzienda) & " AND YEAR(DATAFATTURA)=" & Anno & _
-                      " AND (TIPODOC='1' OR TIPODOC='4'  OR TIPODOC='7'  OR TIPODOC='8')", BaseMondoAbacoFatturazione, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockReadOnly)
+                      " AND (TIPODOC='1' OR TIPODOC='4'  OR TIPODOC='7'  OR TIPODOC='8')", BaseMondoJalvevioFatturazione, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockReadOnly)
 
             ' On an empty result the progress bar keeps its previous Maximum and Value, and the
             ' loop below adds no rows.
@@ -240,7 +240,7 @@ Partial Module basImportaMondoAbaco
             ' Purchase headers of type A, selected by the year of DataOperazione rather than
             ' DataFattura. A supplier invoice dated in an earlier year but registered in this year
             ' is therefore included.
-            rstVEN.Open("SELECT * FROM TESTATEDOCACQ WHERE CODICEAZ=" & CLng(CodAnaAzienda) & " AND YEAR(DATAOPERAZIONE)='" & Anno & "' AND TIPODOC='A'", BaseMondoAbacoFatturazione, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockReadOnly)
+            rstVEN.Open("SELECT * FROM TESTATEDOCACQ WHERE CODICEAZ=" & CLng(CodAnaAzienda) & " AND YEAR(DATAOPERAZIONE)='" & Anno & "' AND TIPODOC='A'", BaseMondoJalvevioFatturazione, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockReadOnly)
 
             If Not rstVEN.EOF Then
 
@@ -458,7 +458,7 @@ Partial Module basImportaMondoAbaco
 
             ' Issued credit notes (type 2), selected by invoice year like FE.
             rstVEN.Open("SELECT * FROM TESTATEDOC WHERE CODICEAZ=" & CLng(CodAnaAzienda) & " AND YEAR(DATAFATTURA)=" & Anno & _
-                      " AND TIPODOC='2'", BaseMondoAbacoFatturazione, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockReadOnly)
+                      " AND TIPODOC='2'", BaseMondoJalvevioFatturazione, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockReadOnly)
 
             If Not rstVEN.EOF Then
 
@@ -586,7 +586,7 @@ Partial Module basImportaMondoAbaco
 
 
             ' Received notes (type N), selected by operation year like FR.
-            rstVEN.Open("SELECT * FROM TESTATEDOCACQ WHERE CODICEAZ=" & CLng(CodAnaAzienda) & " AND YEAR(DATAOPERAZIONE)='" & Anno & "' AND TIPODOC='N'", BaseMondoAbacoFatturazione, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockReadOnly)
+            rstVEN.Open("SELECT * FROM TESTATEDOCACQ WHERE CODICEAZ=" & CLng(CodAnaAzienda) & " AND YEAR(DATAOPERAZIONE)='" & Anno & "' AND TIPODOC='N'", BaseMondoJalvevioFatturazione, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockReadOnly)
 
             If Not rstVEN.EOF Then
 
@@ -704,7 +704,7 @@ Partial Module basImportaMondoAbaco
             ' AnaEsteraNoBL_e_NoIntra returns False, so each sales document goes to FE, to FN, or
             ' to neither.
             rstVEN.Open("SELECT * FROM TESTATEDOC WHERE CODICEAZ=" & CLng(CodAnaAzienda) & " AND YEAR(DATAFATTURA)=" & Anno & _
-                      " AND (TIPODOC='1' OR TIPODOC='4'  OR TIPODOC='7'  OR TIPODOC='8')", BaseMondoAbacoFatturazione, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockReadOnly)
+                      " AND (TIPODOC='1' OR TIPODOC='4'  OR TIPODOC='7'  OR TIPODOC='8')", BaseMondoJalvevioFatturazione, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockReadOnly)
 
             If Not rstVEN.EOF Then
 
@@ -736,7 +736,7 @@ Partial Module basImportaMondoAbaco
 
                         ' The customer code is converted with CLng before it goes into the query.
                         ' A non-numeric code raises an error, which goes to the handler.
-                        rstANA.Open("SELECT * FROM CLIENTI WHERE CodiceAna=" & CLng(rstVEN.Fields.Item("codiceana").Value) & "", BaseMondoAbacoFatturazione, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockReadOnly)
+                        rstANA.Open("SELECT * FROM CLIENTI WHERE CodiceAna=" & CLng(rstVEN.Fields.Item("codiceana").Value) & "", BaseMondoJalvevioFatturazione, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockReadOnly)
 
                         ' A document whose customer has no CLIENTI row adds no row and writes no
                         ' log entry.
@@ -893,7 +893,7 @@ Partial Module basImportaMondoAbaco
 
             ' The same received notes as NR. SE keeps the foreign suppliers for which
             ' AnaEsteraNoBL_e_NoIntra returns False.
-            rstVEN.Open("SELECT * FROM TESTATEDOCACQ WHERE CODICEAZ=" & CLng(CodAnaAzienda) & " AND YEAR(DATAOPERAZIONE)='" & Anno & "' AND TIPODOC='N'", BaseMondoAbacoFatturazione, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockReadOnly)
+            rstVEN.Open("SELECT * FROM TESTATEDOCACQ WHERE CODICEAZ=" & CLng(CodAnaAzienda) & " AND YEAR(DATAOPERAZIONE)='" & Anno & "' AND TIPODOC='N'", BaseMondoJalvevioFatturazione, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockReadOnly)
 
             If Not rstVEN.EOF Then
 
@@ -923,7 +923,7 @@ Partial Module basImportaMondoAbaco
 
                         ' The lookup uses FORNITORI instead of CLIENTI. A supplier without a row
                         ' there adds no row and writes no log entry.
-                        rstANA.Open("SELECT * FROM FORNITORI WHERE CodiceAna=" & CLng(rstVEN.Fields.Item("codiceana").Value) & "", BaseMondoAbacoFatturazione, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockReadOnly)
+                        rstANA.Open("SELECT * FROM FORNITORI WHERE CodiceAna=" & CLng(rstVEN.Fields.Item("codiceana").Value) & "", BaseMondoJalvevioFatturazione, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockReadOnly)
 
                         ' There is no log entry for a missing VAT number or fiscal code in this
                         ' section.
@@ -1104,8 +1104,8 @@ Partial Module basImportaMondoAbaco
                 MsgBox("Importazione terminata.", MsgBoxStyle.Information, "Importazione dati dettaglio Abaco")
             End If
 
-            ' The connection is closed here only on the path where ApriDBMondoAbaco returned True.
-            BaseMondoAbacoFatturazione.Close()
+            ' The connection is closed here only on the path where ApriDBMondoJalvevio returned True.
+            BaseMondoJalvevioFatturazione.Close()
 
         End If
         ' Keeps normal completion from falling into the error handler.

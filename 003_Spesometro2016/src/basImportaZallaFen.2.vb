@@ -17,7 +17,7 @@ Partial Module basImportaZallaFen
         On Error GoTo errImportaAggregati
 
         ' Returning here leaves the anomaly file, the form and the cursor untouched.
-        If Not ApriDBZallaFen() Then
+        If Not ApriDBMondoJalvevio() Then
             Exit Sub
         End If
 
@@ -65,7 +65,7 @@ Partial Module basImportaZallaFen
         ' keyset cursor is used so that RecordCount can be read.
         adotestate.Open("SELECT CODICEANA, PARTITAIVA, CODICEFISCALE FROM TESTATEDOC WHERE CODICEAZ=" & CodAnaAzienda _
                         & " AND YEAR(DataFattura)=" & DataDal _
-                        & " GROUP BY CODICEANA, PARTITAIVA, CODICEFISCALE ORDER BY CODICEANA", BaseZallaFenFatturazione, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockReadOnly)
+                        & " GROUP BY CODICEANA, PARTITAIVA, CODICEFISCALE ORDER BY CODICEANA", BaseMondoJalvevioFatturazione, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockReadOnly)
 
         If Not adotestate.EOF Then
             ' Moving to the end and back makes RecordCount reliable. With no rows, the bar keeps
@@ -125,7 +125,7 @@ Partial Module basImportaZallaFen
                 adodettagli.Open("SELECT * FROM TESTATEDOC WHERE CODICEAZ=" & CodAnaAzienda _
                                  & " AND YEAR(DataFattura)=" & DataDal _
                                  & " AND CODICEANA=" & adotestate.Fields("CODICEANA").Value _
-                                 & " AND (TIPODOC='1' OR TIPODOC='2' OR TIPODOC='4')", BaseZallaFenFatturazione, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockReadOnly)
+                                 & " AND (TIPODOC='1' OR TIPODOC='2' OR TIPODOC='4')", BaseMondoJalvevioFatturazione, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockReadOnly)
 
                 Dim CDA As Boolean
                 CDA = False
@@ -232,7 +232,7 @@ Partial Module basImportaZallaFen
                                  & " AND YEAR(DATAOPERAZIONE)=" & DataDal _
                                  & " AND CODICEFISCALE='" & Replace(adotestate.Fields("CODICEFISCALE").Value & "", "'", "''") _
                                  & "' " & " AND PARTITAIVA='" & Replace(adotestate.Fields("PARTITAIVA").Value & "", "'", "''") _
-                                 & "' AND (TIPODOC='A' OR TIPODOC='N')", BaseZallaFenFatturazione, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockReadOnly)
+                                 & "' AND (TIPODOC='A' OR TIPODOC='N')", BaseMondoJalvevioFatturazione, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockReadOnly)
 
                 Do While Not adodettagli.EOF
                     CDA = False
@@ -387,7 +387,7 @@ AggiungiProgressAgg:
 
         adotestate.Open("SELECT CODICEANA, PARTITAIVA, CODICEFISCALE FROM TESTATEDOC WHERE CODICEAZ=" & CodAnaAzienda _
                         & " AND YEAR(DataFattura)=" & DataDal _
-                        & " GROUP BY CODICEANA, PARTITAIVA, CODICEFISCALE ORDER BY CODICEANA", BaseZallaFenFatturazione, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockReadOnly)
+                        & " GROUP BY CODICEANA, PARTITAIVA, CODICEFISCALE ORDER BY CODICEANA", BaseMondoJalvevioFatturazione, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockReadOnly)
 
         If Not adotestate.EOF Then
             adotestate.MoveLast()
@@ -444,7 +444,7 @@ AggiungiProgressAgg:
                                      & " AND YEAR(DATAOPERAZIONE)=" & DataDal _
                                      & " AND CODICEFISCALE='" & Replace(adotestate.Fields("CODICEFISCALE").Value & "", "'", "''") _
                                      & "' " & " AND PARTITAIVA='" & Replace(adotestate.Fields("PARTITAIVA").Value & "", "'", "''") _
-                                     & "' AND (TIPODOC='A' OR TIPODOC='N')", BaseZallaFenFatturazione, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockReadOnly)
+                                     & "' AND (TIPODOC='A' OR TIPODOC='N')", BaseMondoJalvevioFatturazione, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockReadOnly)
 
                     Dim CDA As Boolean
                     Do While Not adodettagli.EOF
@@ -612,7 +612,7 @@ AggiungiProgressiveB:
 
         adotestate.Open("SELECT CODICEANA, PARTITAIVA, CODICEFISCALE FROM TESTATEDOC WHERE CODICEAZ=" & CodAnaAzienda _
                         & " AND YEAR(DataFattura)=" & DataDal _
-                        & " GROUP BY CODICEANA, PARTITAIVA, CODICEFISCALE ORDER BY CODICEANA", BaseZallaFenFatturazione, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockReadOnly)
+                        & " GROUP BY CODICEANA, PARTITAIVA, CODICEFISCALE ORDER BY CODICEANA", BaseMondoJalvevioFatturazione, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockReadOnly)
 
 
         If Not adotestate.EOF Then
@@ -640,7 +640,7 @@ AggiungiProgressiveB:
                 Dim adoclienti As ADODB.Recordset
                 adoclienti = New ADODB.Recordset
                 adoclienti.Open("SELECT * FROM CLIENTI WHERE CodiceAna=" & adotestate.Fields("codiceana").Value _
-                                & "", BaseZallaFenFatturazione, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockReadOnly)
+                                & "", BaseMondoJalvevioFatturazione, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockReadOnly)
 
                 ' Without a CLIENTI row, Dato(7) to Dato(10) stay as SvuotaDato left them. Name,
                 ' town, country code and address are passed to VBL with widths 60, 40, 3 and 40.
@@ -687,7 +687,7 @@ AggiungiProgressiveB:
                 adodettagli.Open("SELECT * FROM TESTATEDOC WHERE CODICEAZ=" & CodAnaAzienda _
                                  & " AND YEAR(DataFattura)=" & DataDal _
                                  & " AND CODICEANA=" & adotestate.Fields("CODICEANA").Value _
-                                 & " AND (TIPODOC='1' OR TIPODOC='2' OR TIPODOC='4')", BaseZallaFenFatturazione, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockReadOnly)
+                                 & " AND (TIPODOC='1' OR TIPODOC='2' OR TIPODOC='4')", BaseMondoJalvevioFatturazione, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockReadOnly)
 
                 Dim CDA As Boolean
                 CDA = False
@@ -795,7 +795,7 @@ AggiungiProgressiveB:
                                  & " AND YEAR(DATAOPERAZIONE)=" & DataDal _
                                  & " AND CODICEFISCALE='" & Replace(adotestate.Fields("CODICEFISCALE").Value & "", "'", "''") _
                                  & "' " & " AND PARTITAIVA='" & Replace(adotestate.Fields("PARTITAIVA").Value & "", "'", "''") _
-                                 & "' AND (TIPODOC='A' OR TIPODOC='N')", BaseZallaFenFatturazione, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockReadOnly)
+                                 & "' AND (TIPODOC='A' OR TIPODOC='N')", BaseMondoJalvevioFatturazione, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockReadOnly)
 
                 Do While Not adodettagli.EOF
                     CDA = False
@@ -954,7 +954,7 @@ ProssimoCliente:
         ' with no qualifying slot and no row.
         adotestate.Open("SELECT CODICEANA, PARTITAIVA, CODICEFISCALE FROM TESTATEDOCACQ WHERE CODICEAZ=" & CodAnaAzienda _
                         & " AND YEAR(DataFattura)=" & DataDal _
-                        & " GROUP BY CODICEANA, PARTITAIVA, CODICEFISCALE ORDER BY CODICEANA", BaseZallaFenFatturazione, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockReadOnly)
+                        & " GROUP BY CODICEANA, PARTITAIVA, CODICEFISCALE ORDER BY CODICEANA", BaseMondoJalvevioFatturazione, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockReadOnly)
 
         If Not adotestate.EOF Then
             adotestate.MoveLast()
@@ -978,7 +978,7 @@ ProssimoCliente:
                 Dim adofornitori As ADODB.Recordset
                 adofornitori = New ADODB.Recordset
                 adofornitori.Open("SELECT * FROM FORNITORI WHERE CodiceAna=" & adotestate.Fields("codiceana").Value _
-                                & "", BaseZallaFenFatturazione, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockReadOnly)
+                                & "", BaseMondoJalvevioFatturazione, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockReadOnly)
 
                 If Not adofornitori.EOF Then
                     If Not IsDBNull(adofornitori.Fields("RagioneSociale").Value) Then
@@ -1026,7 +1026,7 @@ ProssimoCliente:
                                      & " AND YEAR(DATAOPERAZIONE)=" & DataDal _
                                      & " AND CODICEFISCALE='" & Replace(adotestate.Fields("CODICEFISCALE").Value & "", "'", "''") _
                                      & "' " & " AND PARTITAIVA='" & Replace(adotestate.Fields("PARTITAIVA").Value & "", "'", "''") _
-                                     & "' AND (TIPODOC='A' OR TIPODOC='N')", BaseZallaFenFatturazione, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockReadOnly)
+                                     & "' AND (TIPODOC='A' OR TIPODOC='N')", BaseMondoJalvevioFatturazione, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockReadOnly)
 
 
                     Do While Not adodettagli.EOF
@@ -1202,7 +1202,7 @@ ProssimoFornitore:
         End If
 
         ' The connection used by every query is closed once the user has been told the outcome.
-        BaseZallaFenFatturazione.Close()
+        BaseMondoJalvevioFatturazione.Close()
 
         Exit Sub
 

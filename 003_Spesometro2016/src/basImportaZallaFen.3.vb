@@ -21,14 +21,14 @@ Partial Module basImportaZallaFen
                 "SELECT PartitaIVA " & _
                 "FROM CLIENTI " & _
                 "WHERE CodiceAna=" & CodiceAna & "", _
-                                BaseZallaFenFatturazione, _
+                                BaseMondoJalvevioFatturazione, _
                                 ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
             Case "F"
                 RsCliFor.Open( _
                 "SELECT PartitaIVA " & _
                 "FROM FORNITORI " & _
                 "WHERE CodiceAna=" & CodiceAna & "", _
-                                BaseZallaFenFatturazione, _
+                                BaseMondoJalvevioFatturazione, _
                                 ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
         End Select
         If Not RsCliFor.EOF Then
@@ -65,14 +65,14 @@ errPIVAAna:
                 "SELECT CodiceFiscale " & _
                 "FROM CLIENTI " & _
                 "WHERE CodiceAna=" & CodiceAna & "", _
-                            BaseZallaFenFatturazione, _
+                            BaseMondoJalvevioFatturazione, _
                             ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
             Case "F"
                 RsCliFor.Open( _
                 "SELECT CodiceFiscale " & _
                 "FROM FORNITORI " & _
                 "WHERE CodiceAna=" & CodiceAna & "", _
-                            BaseZallaFenFatturazione, _
+                            BaseMondoJalvevioFatturazione, _
                             ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
         End Select
         If Not RsCliFor.EOF Then
@@ -109,14 +109,14 @@ errCFAAna:
                 "SELECT CODICESTERO " & _
                 "FROM CLIENTI " & _
                 "WHERE CodiceAna=" & CodiceAna & "", _
-                            BaseZallaFenFatturazione, _
+                            BaseMondoJalvevioFatturazione, _
                             ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
             Case "F"
                 RsCliFor.Open( _
                 "SELECT CODICESTERO " & _
                 "FROM FORNITORI " & _
                 "WHERE CodiceAna=" & CodiceAna & "", _
-                            BaseZallaFenFatturazione, _
+                            BaseMondoJalvevioFatturazione, _
                             ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
         End Select
         If Not RsCliFor.EOF Then
@@ -156,14 +156,14 @@ errAnaEstera:
                 "SELECT CODICESTERO " & _
                 "FROM CLIENTI " & _
                 "WHERE CodiceAna=" & CodiceAna & "", _
-                            BaseZallaFenFatturazione, _
+                            BaseMondoJalvevioFatturazione, _
                             ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
             Case "F"
                 RsCliFor.Open( _
                 "SELECT CODICESTERO " & _
                 "FROM FORNITORI " & _
                 "WHERE CodiceAna=" & CodiceAna & "", _
-                            BaseZallaFenFatturazione, _
+                            BaseMondoJalvevioFatturazione, _
                             ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
         End Select
         If Not RsCliFor.EOF Then
@@ -173,7 +173,7 @@ errAnaEstera:
                     "SELECT * " & _
                     "FROM StatiEsteri " & _
                     "WHERE ID=" & RsCliFor.Fields("CODICESTERO").Value & "", _
-                                BaseZallaFenFatturazione, _
+                                BaseMondoJalvevioFatturazione, _
                                 ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
                                 
                     ' A matching country row with neither flag set leaves the result False.
@@ -212,7 +212,7 @@ errAnaEsteraNoBL_e_NoIntra:
         "SELECT CodiceStato " & _
         "FROM StatiEsteri " & _
         "WHERE ID=" & CODICESTERO & "", _
-                    BaseZallaFenFatturazione, _
+                    BaseMondoJalvevioFatturazione, _
                     ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
                         
         If Not RsStato.EOF Then
@@ -301,7 +301,7 @@ errCodiceStato_da_CODICESTERO:
         ' Apostrophes are doubled so that a code containing one still forms a valid quoted SQL
         ' literal.
         rsCI.Open("SELECT Tipo From CodiciIVA WHERE CodiceIVA='" & Replace(CIVA, "'", "''") & "'", _
-                BaseZallaFenFatturazione, _
+                BaseMondoJalvevioFatturazione, _
                 ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
         If Not rsCI.EOF Then
             If Not IsDBNull(rsCI.Fields("Tipo").Value) Then

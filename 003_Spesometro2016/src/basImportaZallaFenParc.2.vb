@@ -14,7 +14,7 @@ Partial Module basImportaZallaFenParc
         On Error GoTo gestisci_errore
 
         ' Exits before the form is disabled, so a failed open leaves the UI as it was.
-        If basModulo.ApriDBZallaFen = False Then Exit Sub
+        If basModulo.ApriDBMondoJalvevioParcellazione = False Then Exit Sub
 
         Dim CartTesto As String = System.Environment.GetFolderPath(Environment.SpecialFolder.DesktopDirectory)
         ' At the end, the mere presence of this file is read as "anomalies found". A file left by
@@ -52,7 +52,7 @@ Partial Module basImportaZallaFenParc
         ' Returns one record per distinct CODICEANA, PARTITAIVA, CODICEFISCALE combination among
         ' the year's sales documents. A code stored with two identifier pairs therefore comes back
         ' twice.
-        rs_ana.Open("SELECT CODICEANA, PARTITAIVA, CODICEFISCALE FROM TESTATEDOC WHERE CODICEAZ=" & basModulo.CodAnaAzienda & " AND YEAR(DataFattura)=" & annoImportazione & " GROUP BY CODICEANA, PARTITAIVA, CODICEFISCALE ORDER BY CODICEANA", basmodulo.BaseZallaFenParcellazione, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
+        rs_ana.Open("SELECT CODICEANA, PARTITAIVA, CODICEFISCALE FROM TESTATEDOC WHERE CODICEAZ=" & basModulo.CodAnaAzienda & " AND YEAR(DataFattura)=" & annoImportazione & " GROUP BY CODICEANA, PARTITAIVA, CODICEFISCALE ORDER BY CODICEANA", basmodulo.BaseMondoJalvevioParcellazione, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
         If rs_ana.EOF = False Then
             ' The move to the end and back is done before RecordCount is read, since that count
             ' sizes the progress bar.
@@ -115,7 +115,7 @@ Partial Module basImportaZallaFenParc
 
                     rs_fatt = New ADODB.Recordset
                     ' Sales are matched by CODICEANA, and only TIPODOC '1', '2' and '4' are read.
-                    rs_fatt.Open("SELECT * FROM TESTATEDOC WHERE CODICEAZ=" & basModulo.CodAnaAzienda & " AND YEAR(DataFattura)=" & annoImportazione & " AND CODICEANA=" & rs_ana.Fields("CODICEANA").Value & " AND (TIPODOC='1' OR TIPODOC='2' OR TIPODOC='4')" & "", basmodulo.BaseZallaFenParcellazione, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
+                    rs_fatt.Open("SELECT * FROM TESTATEDOC WHERE CODICEAZ=" & basModulo.CodAnaAzienda & " AND YEAR(DataFattura)=" & annoImportazione & " AND CODICEANA=" & rs_ana.Fields("CODICEANA").Value & " AND (TIPODOC='1' OR TIPODOC='2' OR TIPODOC='4')" & "", basmodulo.BaseMondoJalvevioParcellazione, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
                     Dim codiceDaConsiderare As Boolean = False
 
                     ' Each document holds up to five VAT slots, each with its own code, taxable
@@ -233,7 +233,7 @@ Partial Module basImportaZallaFenParc
                     ' PARTITAIVA pair, not on CODICEANA. The concatenation turns a NULL field into
                     ' an empty string, and doubled single quotes keep the literal intact. Only
                     ' TIPODOC 'A' and 'N' are read, filtered on DATAOPERAZIONE.
-                    rs_fatt.Open("SELECT * FROM TESTATEDOCACQ WHERE CODICEAZ=" & basModulo.CodAnaAzienda & " AND YEAR(DATAOPERAZIONE)=" & annoImportazione & " AND CODICEFISCALE='" & Replace("" & rs_ana.Fields("CODICEFISCALE").Value, "'", "''") & "' " & " AND PARTITAIVA='" & Replace("" & rs_ana.Fields("PARTITAIVA").Value, "'", "''") & "' AND (TIPODOC='A' OR TIPODOC='N')" & "", basmodulo.BaseZallaFenParcellazione, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
+                    rs_fatt.Open("SELECT * FROM TESTATEDOCACQ WHERE CODICEAZ=" & basModulo.CodAnaAzienda & " AND YEAR(DATAOPERAZIONE)=" & annoImportazione & " AND CODICEFISCALE='" & Replace("" & rs_ana.Fields("CODICEFISCALE").Value, "'", "''") & "' " & " AND PARTITAIVA='" & Replace("" & rs_ana.Fields("PARTITAIVA").Value, "'", "''") & "' AND (TIPODOC='A' OR TIPODOC='N')" & "", basmodulo.BaseMondoJalvevioParcellazione, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
                     Do While rs_fatt.EOF = False
 
                         codiceDaConsiderare = False
@@ -384,7 +384,7 @@ Partial Module basImportaZallaFenParc
         rs_ana = New ADODB.Recordset
         ' Second walk over the same client list. Only identifiers without an FA row yet are
         ' processed, and only purchases are read.
-        rs_ana.Open("SELECT CODICEANA, PARTITAIVA, CODICEFISCALE FROM TESTATEDOC WHERE CODICEAZ=" & basModulo.CodAnaAzienda & " AND YEAR(DataFattura)=" & annoImportazione & " GROUP BY CODICEANA, PARTITAIVA, CODICEFISCALE ORDER BY CODICEANA", basmodulo.BaseZallaFenParcellazione, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
+        rs_ana.Open("SELECT CODICEANA, PARTITAIVA, CODICEFISCALE FROM TESTATEDOC WHERE CODICEAZ=" & basModulo.CodAnaAzienda & " AND YEAR(DataFattura)=" & annoImportazione & " GROUP BY CODICEANA, PARTITAIVA, CODICEFISCALE ORDER BY CODICEANA", basmodulo.BaseMondoJalvevioParcellazione, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
         If rs_ana.EOF = False Then
             rs_ana.MoveLast()
             rs_ana.MoveFirst()
@@ -434,7 +434,7 @@ Partial Module basImportaZallaFenParc
                         pingo = 0
 
                         rs_fatt = New ADODB.Recordset
-                        rs_fatt.Open("SELECT * FROM TESTATEDOCACQ WHERE CODICEAZ=" & basModulo.CodAnaAzienda & " AND YEAR(DATAOPERAZIONE)=" & annoImportazione & " AND CODICEFISCALE='" & Replace("" & rs_ana.Fields("CODICEFISCALE").Value, "'", "''") & "' " & " AND PARTITAIVA='" & Replace("" & rs_ana.Fields("PARTITAIVA").Value, "'", "''") & "' AND (TIPODOC='A' OR TIPODOC='N')" & "", basmodulo.BaseZallaFenParcellazione, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
+                        rs_fatt.Open("SELECT * FROM TESTATEDOCACQ WHERE CODICEAZ=" & basModulo.CodAnaAzienda & " AND YEAR(DATAOPERAZIONE)=" & annoImportazione & " AND CODICEFISCALE='" & Replace("" & rs_ana.Fields("CODICEFISCALE").Value, "'", "''") & "' " & " AND PARTITAIVA='" & Replace("" & rs_ana.Fields("PARTITAIVA").Value, "'", "''") & "' AND (TIPODOC='A' OR TIPODOC='N')" & "", basmodulo.BaseMondoJalvevioParcellazione, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
                         Dim Codice_IVA_DaConsiderare As Boolean
                         Do While rs_fatt.EOF = False
                             Codice_IVA_DaConsiderare = False
@@ -591,7 +591,7 @@ Partial Module basImportaZallaFenParc
         ' From here on, rows go to the BL grid.
         rptcFA = frmModello.rptcBL
         ' Third walk over the client list, now for foreign clients only.
-        rs_ana.Open("SELECT CODICEANA, PARTITAIVA, CODICEFISCALE FROM TESTATEDOC WHERE CODICEAZ=" & basModulo.CodAnaAzienda & " AND YEAR(DataFattura)=" & annoImportazione & " GROUP BY CODICEANA, PARTITAIVA, CODICEFISCALE ORDER BY CODICEANA", basmodulo.BaseZallaFenParcellazione, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
+        rs_ana.Open("SELECT CODICEANA, PARTITAIVA, CODICEFISCALE FROM TESTATEDOC WHERE CODICEAZ=" & basModulo.CodAnaAzienda & " AND YEAR(DataFattura)=" & annoImportazione & " GROUP BY CODICEANA, PARTITAIVA, CODICEFISCALE ORDER BY CODICEANA", basmodulo.BaseMondoJalvevioParcellazione, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
         If rs_ana.EOF = False Then
             rs_ana.MoveLast()
             rs_ana.MoveFirst()
@@ -618,7 +618,7 @@ Partial Module basImportaZallaFenParc
                         ' Name, town, country and address come from CLIENTI, and NULL fields are
                         ' skipped. With no CLIENTI row, columns 7–10 keep whatever SvuotaDato
                         ' left.
-                        rs_ana_cursor.Open("SELECT * FROM CLIENTI WHERE CodiceAna=" & rs_ana.Fields("codiceana").Value & "", basmodulo.BaseZallaFenParcellazione, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
+                        rs_ana_cursor.Open("SELECT * FROM CLIENTI WHERE CodiceAna=" & rs_ana.Fields("codiceana").Value & "", basmodulo.BaseMondoJalvevioParcellazione, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
                         If rs_ana_cursor.EOF = False Then
                             If Not IsDBNull(rs_ana_cursor.Fields("RagioneSociale").Value) Then Dato(7) = VBL(rs_ana_cursor.Fields("RagioneSociale").Value, 60)
                             If Not IsDBNull(rs_ana_cursor.Fields("Comune").Value) Then Dato(8) = VBL(rs_ana_cursor.Fields("Comune").Value, 40)
@@ -648,7 +648,7 @@ Partial Module basImportaZallaFenParc
                         pingo = 0
 
                         rs_fatt = New ADODB.Recordset
-                        rs_fatt.Open("SELECT * FROM TESTATEDOC WHERE CODICEAZ=" & basModulo.CodAnaAzienda & " AND YEAR(DataFattura)=" & annoImportazione & " AND CODICEANA=" & rs_ana.Fields("CODICEANA").Value & " AND (TIPODOC='1' OR TIPODOC='2' OR TIPODOC='4')" & "", basmodulo.BaseZallaFenParcellazione, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
+                        rs_fatt.Open("SELECT * FROM TESTATEDOC WHERE CODICEAZ=" & basModulo.CodAnaAzienda & " AND YEAR(DataFattura)=" & annoImportazione & " AND CODICEANA=" & rs_ana.Fields("CODICEANA").Value & " AND (TIPODOC='1' OR TIPODOC='2' OR TIPODOC='4')" & "", basmodulo.BaseMondoJalvevioParcellazione, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
                         Dim codiceDaConsiderare As Boolean = False
                         Do While rs_fatt.EOF = False
 
@@ -748,7 +748,7 @@ Partial Module basImportaZallaFenParc
                         rs_fatt = New ADODB.Recordset
                         ' Same exact-pair match on CODICEFISCALE and PARTITAIVA as in the domestic
                         ' pass.
-                        rs_fatt.Open("SELECT * FROM TESTATEDOCACQ WHERE CODICEAZ=" & basModulo.CodAnaAzienda & " AND YEAR(DATAOPERAZIONE)=" & annoImportazione & " AND CODICEFISCALE='" & Replace("" & rs_ana.Fields("CODICEFISCALE").Value, "'", "''") & "' " & " AND PARTITAIVA='" & Replace("" & rs_ana.Fields("PARTITAIVA").Value, "'", "''") & "' AND (TIPODOC='A' OR TIPODOC='N')" & "", basmodulo.BaseZallaFenParcellazione, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
+                        rs_fatt.Open("SELECT * FROM TESTATEDOCACQ WHERE CODICEAZ=" & basModulo.CodAnaAzienda & " AND YEAR(DATAOPERAZIONE)=" & annoImportazione & " AND CODICEFISCALE='" & Replace("" & rs_ana.Fields("CODICEFISCALE").Value, "'", "''") & "' " & " AND PARTITAIVA='" & Replace("" & rs_ana.Fields("PARTITAIVA").Value, "'", "''") & "' AND (TIPODOC='A' OR TIPODOC='N')" & "", basmodulo.BaseMondoJalvevioParcellazione, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
                         Do While rs_fatt.EOF = False
 
                             codiceDaConsiderare = False
@@ -896,7 +896,7 @@ Partial Module basImportaZallaFenParc
         rs_ana = New ADODB.Recordset
         ' Fourth walk, over suppliers. The list comes from purchase documents, and the lookups
         ' below use "F".
-        rs_ana.Open("SELECT CODICEANA, PARTITAIVA, CODICEFISCALE FROM TESTATEDOCACQ WHERE CODICEAZ=" & basModulo.CodAnaAzienda & " AND YEAR(DataFattura)=" & annoImportazione & " GROUP BY CODICEANA, PARTITAIVA, CODICEFISCALE ORDER BY CODICEANA", basmodulo.BaseZallaFenParcellazione, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
+        rs_ana.Open("SELECT CODICEANA, PARTITAIVA, CODICEFISCALE FROM TESTATEDOCACQ WHERE CODICEAZ=" & basModulo.CodAnaAzienda & " AND YEAR(DataFattura)=" & annoImportazione & " GROUP BY CODICEANA, PARTITAIVA, CODICEFISCALE ORDER BY CODICEANA", basmodulo.BaseMondoJalvevioParcellazione, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
         If rs_ana.EOF = False Then
             rs_ana.MoveLast()
             rs_ana.MoveFirst()
@@ -921,7 +921,7 @@ Partial Module basImportaZallaFenParc
                         rs_ana_cursor = New ADODB.Recordset
                         ' Supplier details come from FORNITORI, with the same NULL handling as for
                         ' clients.
-                        rs_ana_cursor.Open("SELECT * FROM FORNITORI WHERE CodiceAna=" & rs_ana.Fields("codiceana").Value & "", basmodulo.BaseZallaFenParcellazione, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
+                        rs_ana_cursor.Open("SELECT * FROM FORNITORI WHERE CodiceAna=" & rs_ana.Fields("codiceana").Value & "", basmodulo.BaseMondoJalvevioParcellazione, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
                         If rs_ana_cursor.EOF = False Then
                             If Not IsDBNull(rs_ana_cursor.Fields("RagioneSociale").Value) Then Dato(7) = VBL(rs_ana_cursor.Fields("RagioneSociale").Value, 60)
                             If Not IsDBNull(rs_ana_cursor.Fields("Comune").Value) Then Dato(8) = VBL(rs_ana_cursor.Fields("Comune").Value, 40)
@@ -958,7 +958,7 @@ Partial Module basImportaZallaFenParc
                         ' stays False, so no row is added.
                         If CercaRAGSOCInItem(rptcFA, 7, Dato(7)) Is Nothing Then
                             rs_fatt = New ADODB.Recordset
-                            rs_fatt.Open("SELECT * FROM TESTATEDOCACQ WHERE CODICEAZ=" & basModulo.CodAnaAzienda & " AND YEAR(DATAOPERAZIONE)=" & annoImportazione & " AND CODICEFISCALE='" & Replace("" & rs_ana.Fields("CODICEFISCALE").Value, "'", "''") & "' " & " AND PARTITAIVA='" & Replace("" & rs_ana.Fields("PARTITAIVA").Value, "'", "''") & "' AND (TIPODOC='A' OR TIPODOC='N')" & "", basmodulo.BaseZallaFenParcellazione, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
+                            rs_fatt.Open("SELECT * FROM TESTATEDOCACQ WHERE CODICEAZ=" & basModulo.CodAnaAzienda & " AND YEAR(DATAOPERAZIONE)=" & annoImportazione & " AND CODICEFISCALE='" & Replace("" & rs_ana.Fields("CODICEFISCALE").Value, "'", "''") & "' " & " AND PARTITAIVA='" & Replace("" & rs_ana.Fields("PARTITAIVA").Value, "'", "''") & "' AND (TIPODOC='A' OR TIPODOC='N')" & "", basmodulo.BaseMondoJalvevioParcellazione, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
                             Do While rs_fatt.EOF = False
 
                                 Codice_IVA_DaConsiderare = False
@@ -1121,7 +1121,7 @@ Partial Module basImportaZallaFenParc
         End If
 
         ' Closed after every recordset above has been closed.
-        basModulo.BaseZallaFenParcellazione.Close()
+        basModulo.BaseMondoJalvevioParcellazione.Close()
 
         Exit Sub
 gestisci_errore:

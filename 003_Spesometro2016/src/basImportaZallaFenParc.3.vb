@@ -16,7 +16,7 @@ Partial Module basImportaZallaFenParc
         On Error GoTo errori
 
         ' Nothing is imported, and no message is shown, when the database cannot be opened.
-        If basModulo.ApriDBZallaFen = True Then
+        If basModulo.ApriDBMondoJalvevioParcellazione = True Then
             Dim CDir As String = Environment.GetFolderPath(Environment.SpecialFolder.DesktopDirectory)
 
             'ELIMINO IL FILE DI LOG SUL DESKTOP DEL PC
@@ -59,7 +59,7 @@ Partial Module basImportaZallaFenParc
             ' The ADODB arguments are a keyset cursor (1), read-only locking (1) and an
             ' unspecified command type (-1). The keyset cursor is what makes RecordCount
             ' available.
-            rsTestata.Open("SELECT * FROM TESTATEDOC WHERE CODICEAZ=" & basModulo.CodAnaAzienda & " AND YEAR(DATAFATTURA)=" & AnnoRifer & " AND (TIPODOC='1' OR TIPODOC='4'  OR TIPODOC='7'  OR TIPODOC='8')", basModulo.BaseZallaFenParcellazione, 1, 1, -1)
+            rsTestata.Open("SELECT * FROM TESTATEDOC WHERE CODICEAZ=" & basModulo.CodAnaAzienda & " AND YEAR(DATAFATTURA)=" & AnnoRifer & " AND (TIPODOC='1' OR TIPODOC='4'  OR TIPODOC='7'  OR TIPODOC='8')", basModulo.BaseMondoJalvevioParcellazione, 1, 1, -1)
             If rsTestata.EOF = False Then
                 ' Walking to the last row and back makes the provider fetch every row, so
                 ' RecordCount is exact before it sizes the progress bar.
@@ -193,7 +193,7 @@ Partial Module basImportaZallaFenParc
             ' Received documents are filtered by the year of DataOperazione, not the invoice date.
             ' An invoice dated late in the previous year but recorded in the reference year is
             ' included.
-            rsTestata.Open("SELECT * FROM TESTATEDOCACQ WHERE CODICEAZ=" & basModulo.CodAnaAzienda & " AND YEAR(DATAOPERAZIONE)='" & AnnoRifer & "' AND TIPODOC='A'", basModulo.BaseZallaFenParcellazione, 1, 1, -1)
+            rsTestata.Open("SELECT * FROM TESTATEDOCACQ WHERE CODICEAZ=" & basModulo.CodAnaAzienda & " AND YEAR(DATAOPERAZIONE)='" & AnnoRifer & "' AND TIPODOC='A'", basModulo.BaseMondoJalvevioParcellazione, 1, 1, -1)
             If rsTestata.EOF = False Then
                 rsTestata.MoveLast()
                 rsTestata.MoveFirst()
@@ -343,7 +343,7 @@ Partial Module basImportaZallaFenParc
             'SELEZIONA LE NOTE DI VARIAZIONE EMESSE
             gridexFE = frmModello.rptcNE
             ' Issued notes are the TIPODOC '2' documents of the reference year.
-            rsTestata.Open("SELECT * FROM TESTATEDOC WHERE CODICEAZ=" & basModulo.CodAnaAzienda & " AND YEAR(DATAFATTURA)=" & AnnoRifer & " AND TIPODOC='2'", basModulo.BaseZallaFenParcellazione, 1, 1, -1)
+            rsTestata.Open("SELECT * FROM TESTATEDOC WHERE CODICEAZ=" & basModulo.CodAnaAzienda & " AND YEAR(DATAFATTURA)=" & AnnoRifer & " AND TIPODOC='2'", basModulo.BaseMondoJalvevioParcellazione, 1, 1, -1)
             If rsTestata.EOF = False Then
                 rsTestata.MoveLast()
                 rsTestata.MoveFirst()
@@ -434,7 +434,7 @@ Partial Module basImportaZallaFenParc
             'SELEZIONA LE NOTE DI VARIAZIONE RICEVUTE
             gridexFE = frmModello.rptcNR
             ' Received notes are selected by operation year, like received invoices.
-            rsTestata.Open("SELECT * FROM TESTATEDOCACQ WHERE CODICEAZ=" & basModulo.CodAnaAzienda & " AND YEAR(DATAOPERAZIONE)='" & AnnoRifer & "' AND TIPODOC='N'", basModulo.BaseZallaFenParcellazione, 1, 1, -1)
+            rsTestata.Open("SELECT * FROM TESTATEDOCACQ WHERE CODICEAZ=" & basModulo.CodAnaAzienda & " AND YEAR(DATAOPERAZIONE)='" & AnnoRifer & "' AND TIPODOC='N'", basModulo.BaseMondoJalvevioParcellazione, 1, 1, -1)
             If rsTestata.EOF = False Then
                 rsTestata.MoveLast()
                 rsTestata.MoveFirst()
@@ -513,7 +513,7 @@ Partial Module basImportaZallaFenParc
             ' This is the same selection as the issued invoices. FE took the customers for which
             ' AnaEstera is False. This pass takes the foreign ones for which
             ' AnaEsteraNoBL_e_NoIntra is False. A document passes at most one of the two tests.
-            rsTestata.Open("SELECT * FROM TESTATEDOC WHERE CODICEAZ=" & basModulo.CodAnaAzienda & " AND YEAR(DATAFATTURA)=" & AnnoRifer & " AND (TIPODOC='1' OR TIPODOC='4'  OR TIPODOC='7'  OR TIPODOC='8')", basModulo.BaseZallaFenParcellazione, 1, 1, -1)
+            rsTestata.Open("SELECT * FROM TESTATEDOC WHERE CODICEAZ=" & basModulo.CodAnaAzienda & " AND YEAR(DATAFATTURA)=" & AnnoRifer & " AND (TIPODOC='1' OR TIPODOC='4'  OR TIPODOC='7'  OR TIPODOC='8')", basModulo.BaseMondoJalvevioParcellazione, 1, 1, -1)
             If rsTestata.EOF = False Then
                 rsTestata.MoveLast()
                 rsTestata.MoveFirst()
@@ -532,7 +532,7 @@ Partial Module basImportaZallaFenParc
                         Dim rsAnaPartite As New ADODB.Recordset
                         ' The customer code is placed in the SQL without quotes, so it must be
                         ' numeric.
-                        rsClienti.Open("SELECT * FROM CLIENTI WHERE CodiceAna=" & rsTestata.Fields("codiceana").Value & "", basModulo.BaseZallaFenParcellazione, 1, 1, -1)
+                        rsClienti.Open("SELECT * FROM CLIENTI WHERE CodiceAna=" & rsTestata.Fields("codiceana").Value & "", basModulo.BaseMondoJalvevioParcellazione, 1, 1, -1)
 
                         ' A document whose customer has no CLIENTI row adds no grid row and no log
                         ' line.
@@ -642,7 +642,7 @@ Partial Module basImportaZallaFenParc
             gridexFE = frmModello.rptcSE
             ' This is the same selection as the received notes. Here only foreign suppliers for
             ' which AnaEsteraNoBL_e_NoIntra is False are kept.
-            rsTestata.Open("SELECT * FROM TESTATEDOCACQ WHERE CODICEAZ=" & basModulo.CodAnaAzienda & " AND YEAR(DATAOPERAZIONE)='" & AnnoRifer & "' AND TIPODOC='N'", basModulo.BaseZallaFenParcellazione, 1, 1, -1)
+            rsTestata.Open("SELECT * FROM TESTATEDOCACQ WHERE CODICEAZ=" & basModulo.CodAnaAzienda & " AND YEAR(DATAOPERAZIONE)='" & AnnoRifer & "' AND TIPODOC='N'", basModulo.BaseMondoJalvevioParcellazione, 1, 1, -1)
             If rsTestata.EOF = False Then
                 rsTestata.MoveLast()
                 rsTestata.MoveFirst()
@@ -656,7 +656,7 @@ Partial Module basImportaZallaFenParc
                         SvuotaDato()
                         Dim rsFornitori As New ADODB.Recordset
                         Dim rsAnaPartite As New ADODB.Recordset
-                        rsFornitori.Open("SELECT * FROM FORNITORI WHERE CodiceAna=" & rsTestata.Fields("codiceana").Value & "", basModulo.BaseZallaFenParcellazione, 1, 1, -1)
+                        rsFornitori.Open("SELECT * FROM FORNITORI WHERE CodiceAna=" & rsTestata.Fields("codiceana").Value & "", basModulo.BaseMondoJalvevioParcellazione, 1, 1, -1)
 
                         ' A supplier with no FORNITORI row adds no grid row and no log line.
                         If rsFornitori.EOF = False Then
@@ -780,9 +780,9 @@ Partial Module basImportaZallaFenParc
                 MsgBox("Importazione terminata.", MsgBoxStyle.Information, "Importazione dati dettaglio Abaco")
             End If
 
-            ' Every query above reads through BaseZallaFenParcellazione, so it is closed only
+            ' Every query above reads through BaseMondoJalvevioParcellazione, so it is closed only
             ' after the last section.
-            BaseZallaFenParcellazione.Close()
+            BaseMondoJalvevioParcellazione.Close()
         End If
         Exit Sub
 errori:

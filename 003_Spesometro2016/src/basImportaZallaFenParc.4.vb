@@ -19,9 +19,9 @@ Partial Module basImportaZallaFenParc
             Case "C"
                 ' CLng keeps the key numeric inside the concatenated SQL. A non-numeric CodiceAna
                 ' raises a conversion error before the query runs.
-                RecAna.Open("SELECT PartitaIVA FROM CLIENTI WHERE CodiceAna=" & CLng(CodiceAna) & "", BaseZallaFenParcellazione, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
+                RecAna.Open("SELECT PartitaIVA FROM CLIENTI WHERE CodiceAna=" & CLng(CodiceAna) & "", BaseMondoJalvevioParcellazione, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
             Case "F"
-                RecAna.Open("SELECT PartitaIVA FROM FORNITORI WHERE CodiceAna=" & CLng(CodiceAna) & "", BaseZallaFenParcellazione, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
+                RecAna.Open("SELECT PartitaIVA FROM FORNITORI WHERE CodiceAna=" & CLng(CodiceAna) & "", BaseMondoJalvevioParcellazione, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
         End Select
 
 
@@ -58,9 +58,9 @@ Errore:
 
         Select Case Tipo
             Case "C"
-                RecAna.Open("SELECT CodiceFiscale FROM CLIENTI WHERE CodiceAna=" & CLng(CodiceAna) & "", BaseZallaFenParcellazione, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
+                RecAna.Open("SELECT CodiceFiscale FROM CLIENTI WHERE CodiceAna=" & CLng(CodiceAna) & "", BaseMondoJalvevioParcellazione, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
             Case "F"
-                RecAna.Open("SELECT CodiceFiscale FROM FORNITORI WHERE CodiceAna=" & CLng(CodiceAna) & "", BaseZallaFenParcellazione, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
+                RecAna.Open("SELECT CodiceFiscale FROM FORNITORI WHERE CodiceAna=" & CLng(CodiceAna) & "", BaseMondoJalvevioParcellazione, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
 
         End Select
 
@@ -96,9 +96,9 @@ Errore:
 
         Select Case Tipo
             Case "C"
-                RecAna.Open("SELECT CODICESTERO FROM CLIENTI WHERE CodiceAna=" & CLng(CodiceAna) & "", BaseZallaFenParcellazione, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
+                RecAna.Open("SELECT CODICESTERO FROM CLIENTI WHERE CodiceAna=" & CLng(CodiceAna) & "", BaseMondoJalvevioParcellazione, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
             Case "F"
-                RecAna.Open("SELECT CODICESTERO FROM FORNITORI WHERE CodiceAna=" & CLng(CodiceAna) & "", BaseZallaFenParcellazione, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
+                RecAna.Open("SELECT CODICESTERO FROM FORNITORI WHERE CodiceAna=" & CLng(CodiceAna) & "", BaseMondoJalvevioParcellazione, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
 
         End Select
 
@@ -140,9 +140,9 @@ Errore:
 
         Select Case Tipo
             Case "C"
-                RecAna.Open("SELECT CODICESTERO FROM CLIENTI WHERE CodiceAna=" & CLng(CodiceAna) & "", BaseZallaFenParcellazione, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
+                RecAna.Open("SELECT CODICESTERO FROM CLIENTI WHERE CodiceAna=" & CLng(CodiceAna) & "", BaseMondoJalvevioParcellazione, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
             Case "F"
-                RecAna.Open("SELECT CODICESTERO FROM FORNITORI WHERE CodiceAna=" & CLng(CodiceAna) & "", BaseZallaFenParcellazione, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
+                RecAna.Open("SELECT CODICESTERO FROM FORNITORI WHERE CodiceAna=" & CLng(CodiceAna) & "", BaseMondoJalvevioParcellazione, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
 
         End Select
 
@@ -151,7 +151,7 @@ Errore:
                 If Len(RecAna.Fields("CODICESTERO").Value) > 0 Then
                     'sto testando codicestero
 
-                    RecStatiEsteri.Open("SELECT * FROM StatiEsteri WHERE ID=" & CLng(RecAna.Fields("CODICESTERO").Value) & "", BaseZallaFenParcellazione, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
+                    RecStatiEsteri.Open("SELECT * FROM StatiEsteri WHERE ID=" & CLng(RecAna.Fields("CODICESTERO").Value) & "", BaseMondoJalvevioParcellazione, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
 
                     ' The result becomes True when the country row has BL set, IntraUE set, or
                     ' both. It stays False when there is no foreign code or no matching country
@@ -199,7 +199,7 @@ Errore:
         ' String assignment, so "000" is kept there as well.
         CodiceStato_da_CODICESTERO = "000"
 
-        RecStatiEsteri.Open("SELECT CodiceStato FROM StatiEsteri WHERE ID=" & CODICESTERO & "", BaseZallaFenParcellazione, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
+        RecStatiEsteri.Open("SELECT CodiceStato FROM StatiEsteri WHERE ID=" & CODICESTERO & "", BaseMondoJalvevioParcellazione, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
 
         If Not RecStatiEsteri.EOF Then
             CodiceStato_da_CODICESTERO = RecStatiEsteri.Fields("CodiceStato").Value
@@ -280,7 +280,7 @@ Errore:
         CodiceIVADaconsiderare = True
 
         ' Single quotes are doubled so that a code containing one stays inside the SQL literal.
-        RecIVA.Open("SELECT Tipo From CodiciIVA WHERE CodiceIVA='" & Replace(CIVA, "'", "''") & "'", BaseZallaFenParcellazione, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
+        RecIVA.Open("SELECT Tipo From CodiciIVA WHERE CodiceIVA='" & Replace(CIVA, "'", "''") & "'", BaseMondoJalvevioParcellazione, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
 
         If Not RecIVA.EOF Then
 

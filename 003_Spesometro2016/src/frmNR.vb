@@ -47,10 +47,10 @@ Public Class frmNR
 
 
         ' An empty registration date is accepted. A valid one must have the same year as
-        ' AnnoFiscale.
+        ' ANNO_RIFERIMENTO.
         If txtDATA_REG.Text <> "" Then
             If IsDate(txtDATA_REG.Text) = True Then
-                If Year(txtDATA_REG.Text) <> m_OggettoConnessione.AnnoFiscale Then MsgBox("Anno registrazione differente dall'anno di riferimento del modello (" & m_OggettoConnessione.AnnoFiscale & ").", vbExclamation, "Controllo") : txtDATA_REG.Focus() : ControllaDati = False : Exit Function
+                If Year(txtDATA_REG.Text) <> ANNO_RIFERIMENTO Then MsgBox("Anno registrazione differente dall'anno di riferimento del modello (" & ANNO_RIFERIMENTO & ").", vbExclamation, "Controllo") : txtDATA_REG.Focus() : ControllaDati = False : Exit Function
 
             Else : MsgBox("Formato data errato.", vbExclamation, "Controllo") : Me.txtDATA_REG.Focus() : ControllaDati = False : Exit Function
             End If
