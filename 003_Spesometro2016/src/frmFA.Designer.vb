@@ -245,7 +245,7 @@ Partial Class frmFA
         Me.UiGroupBox2.Controls.Add(Me.Label24)
         Me.UiGroupBox2.Location = New System.Drawing.Point(12, 100)
         Me.UiGroupBox2.Name = "UiGroupBox2"
-        Me.UiGroupBox2.Size = New System.Drawing.Size(600, 101)
+        Me.UiGroupBox2.Size = New System.Drawing.Size(606, 101)
         Me.UiGroupBox2.TabIndex = 11
         Me.UiGroupBox2.Text = "OPERAZIONI ATTIVE"
         Me.UiGroupBox2.TextAlignment = Janus.Windows.EditControls.TextAlignment.Far
@@ -277,7 +277,7 @@ Partial Class frmFA
         'txtA_IMPOSTA
         '
         Me.txtA_IMPOSTA.DecimalDigits = 0
-        Me.txtA_IMPOSTA.Location = New System.Drawing.Point(488, 19)
+        Me.txtA_IMPOSTA.Location = New System.Drawing.Point(494, 19)
         Me.txtA_IMPOSTA.Name = "txtA_IMPOSTA"
         Me.txtA_IMPOSTA.Size = New System.Drawing.Size(104, 20)
         Me.txtA_IMPOSTA.TabIndex = 3
@@ -346,7 +346,7 @@ Partial Class frmFA
         'txtA_IMPOSTA_NC
         '
         Me.txtA_IMPOSTA_NC.DecimalDigits = 0
-        Me.txtA_IMPOSTA_NC.Location = New System.Drawing.Point(488, 71)
+        Me.txtA_IMPOSTA_NC.Location = New System.Drawing.Point(494, 71)
         Me.txtA_IMPOSTA_NC.Name = "txtA_IMPOSTA_NC"
         Me.txtA_IMPOSTA_NC.Size = New System.Drawing.Size(104, 20)
         Me.txtA_IMPOSTA_NC.TabIndex = 9
@@ -380,7 +380,7 @@ Partial Class frmFA
         Me.UiGroupBox8.Controls.Add(Me.Label29)
         Me.UiGroupBox8.Location = New System.Drawing.Point(12, 207)
         Me.UiGroupBox8.Name = "UiGroupBox8"
-        Me.UiGroupBox8.Size = New System.Drawing.Size(600, 101)
+        Me.UiGroupBox8.Size = New System.Drawing.Size(606, 101)
         Me.UiGroupBox8.TabIndex = 12
         Me.UiGroupBox8.Text = "OPERAZIONI PASSIVE"
         Me.UiGroupBox8.TextAlignment = Janus.Windows.EditControls.TextAlignment.Far
@@ -412,7 +412,7 @@ Partial Class frmFA
         'txtP_IMPOSTA
         '
         Me.txtP_IMPOSTA.DecimalDigits = 0
-        Me.txtP_IMPOSTA.Location = New System.Drawing.Point(488, 19)
+        Me.txtP_IMPOSTA.Location = New System.Drawing.Point(494, 19)
         Me.txtP_IMPOSTA.Name = "txtP_IMPOSTA"
         Me.txtP_IMPOSTA.Size = New System.Drawing.Size(104, 20)
         Me.txtP_IMPOSTA.TabIndex = 3
@@ -481,7 +481,7 @@ Partial Class frmFA
         'txtP_IMPOSTA_NC
         '
         Me.txtP_IMPOSTA_NC.DecimalDigits = 0
-        Me.txtP_IMPOSTA_NC.Location = New System.Drawing.Point(488, 71)
+        Me.txtP_IMPOSTA_NC.Location = New System.Drawing.Point(494, 71)
         Me.txtP_IMPOSTA_NC.Name = "txtP_IMPOSTA_NC"
         Me.txtP_IMPOSTA_NC.Size = New System.Drawing.Size(104, 20)
         Me.txtP_IMPOSTA_NC.TabIndex = 9
@@ -512,7 +512,7 @@ Partial Class frmFA
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.None
         Me.BackColor = System.Drawing.Color.White
         Me.CancelButton = Me.cmdCancel
-        Me.ClientSize = New System.Drawing.Size(624, 350)
+        Me.ClientSize = New System.Drawing.Size(630, 350)
         Me.ControlBox = False
         Me.Controls.Add(Me.UiGroupBox8)
         Me.Controls.Add(Me.UiGroupBox2)

@@ -84,12 +84,16 @@ Errori:
     End Sub
 
     Private Sub cmdImportaFile_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdImportaFile.Click
-        frmImportaFile.ShowDialog()
+        Using f As New frmImportaFile
+            f.ShowDialog()
+        End Using
         CaricaAziende()
     End Sub
 
     Private Sub cmdImportaAziende_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdImportaAziende.Click
-        frmImportAziendaJalvevio.ShowDialog()
+        Using f As New frmImportAziendaJalvevio
+            f.ShowDialog()
+        End Using
         CaricaAziende()
     End Sub
 End Class

@@ -2179,6 +2179,8 @@ Partial Class frmModello
         '
         Me.smallImageListStandard.ImageStream = CType(resources.GetObject("smallImageListStandard.ImageStream"), System.Windows.Forms.ImageListStreamer)
         Me.smallImageListStandard.TransparentColor = System.Drawing.Color.Transparent
+        ' The icon strip is missing art: 18 blank 16x16 images stand in for it, so the names below have their images.
+        If Me.smallImageListStandard.ImageStream Is Nothing Then Me.smallImageListStandard.Images.AddStrip(New System.Drawing.Bitmap(288, 16))
         Me.smallImageListStandard.Images.SetKeyName(0, "save.ico")
         Me.smallImageListStandard.Images.SetKeyName(1, "undo.ico")
         Me.smallImageListStandard.Images.SetKeyName(2, "delete.ico")

@@ -73,7 +73,7 @@ Namespace ADODB
                         Riga(i) = AccessSql.DaArchivio(Campi(i).Genere, Grezzo(Lettore, i + Primo))
                     Next
                     Righe.Add(Riga)
-                    If ConRowid Then Rowid.Add(Lettore.GetInt64(0))
+                    If ConRowid Then Rowid.Add(If(Lettore.IsDBNull(0), 0L, Lettore.GetInt64(0)))
                 Loop
             Finally
                 Lettore.Close()

@@ -42,4 +42,55 @@ Public Class LicenzaTests
         VerificaRifiuto(PortaLibera())
     End Sub
 
+    ' frmImportaFile: a telematic file of a company that isn't in the database, which already holds
+    ' another, is refused while the licence server refuses: nothing is written.
+    <Fact>
+    Public Sub ImportaFileDiUnaSecondaAzienda_RifiutatoDallaLicenza()
+        Using p As New Programma
+            Spesometro2016.basModulo.CodAnaAzienda = ""
+            Spesometro2016.basModulo.SalvaAB_AZIENDE("RSSMRA80A01H501U", "01234567897", "620100", "", "", "", True, "ROSSI", "MARIO", "M", "", "", "", "", "", "", "", "", "", "", "", "", "", "", "", "", "", "", False, "", False, False)
+            Spesometro2016.basModulo.CodAnaAzienda = ""
+            Spesometro2016.basModulo.SalvaAB_AZIENDE("VRDGNN75C03L219K", "09876543213", "620100", "", "", "", True, "VERDI", "GIANNI", "M", "", "", "", "", "", "", "", "", "", "", "", "", "", "", "", "", "", "", False, "", False, False)
+            Dim Seconda As String = Spesometro2016.basModulo.CodAnaAzienda
+            Spesometro2016.basModulo.Base.Execute("INSERT INTO AB_FRONTESPIZIO (CodiceAna, ANNO, MESE, TIPOINVIO, TIPO_DATI, TIPO_IMPEGNO) VALUES ('" & Seconda & "', '2015', '', '0', 'D', '1')")
+            Dim File As String = IO.Path.Combine(p.Cartella, "seconda.txt")
+            Assert.True(New Spesometro2016.frmInvioTelematico().CreaFileTelematico(1, File))
+            Spesometro2016.basModulo.Base.Execute("DELETE FROM AB_FRONTESPIZIO")
+            Spesometro2016.basModulo.Base.Execute("DELETE FROM AB_AZIENDE WHERE CodiceAna='" & Seconda & "'")
+
+            Dim porta As Integer = PortaLibera()
+            Dim server As System.Net.HttpListener = Global.ServerLicenze.ServerLicenze.Avvia(porta)
+            Dim prima As String = GetSetting("Spesometro2016", "Costanti", Chiave, "")
+            SaveSetting("Spesometro2016", "Costanti", Chiave, "http://localhost:" & porta & "/ServizioAttivazioni.asmx")
+            Dim Lista As Spesometro2016.frmInputAzienda = Spesometro2016.My.MyProject.Forms.frmInputAzienda
+            Lista.Show()
+            Try
+                Importa(p, Lista, File)
+            Finally
+                server.Stop()
+                If prima = "" Then DeleteSetting("Spesometro2016", "Costanti", Chiave) Else SaveSetting("Spesometro2016", "Costanti", Chiave, prima)
+            End Try
+            Dim rs As ADODB.Recordset = Programma.Leggi("SELECT COUNT(*) AS N FROM AB_AZIENDE")
+            Assert.Equal(1, CInt(rs.Fields("N").Value))
+            rs.Close()
+            rs = Programma.Leggi("SELECT COUNT(*) AS N FROM AB_FRONTESPIZIO")
+            Assert.Equal(0, CInt(rs.Fields("N").Value))
+            rs.Close()
+            ' The same file into an empty database needs no licence: the refusal above was the check's.
+            Spesometro2016.basModulo.Base.Execute("DELETE FROM AB_AZIENDE")
+            Importa(p, Lista, File)
+            rs = Programma.Leggi("SELECT * FROM AB_AZIENDE")
+            Assert.Equal("VRDGNN75C03L219K", rs.Fields("CF").Value)
+            rs.Close()
+        End Using
+    End Sub
+
+    ' "Importa file telematico" on the company list, confirmed, with that file.
+    Private Shared Sub Importa(ByVal p As Programma, ByVal Lista As Spesometro2016.frmInputAzienda, ByVal File As String)
+        p.Quando(Of Spesometro2016.frmImportaFile)(Sub(f) f.cmdImporta.PerformClick())
+        p.Risposta(DialogResult.Yes)
+        p.File(File)
+        Lista.cmdImportaFile.PerformClick()
+    End Sub
+
 End Class
