@@ -69,17 +69,20 @@ Public Module basModulo
     End Function
 
     ''' <summary>
-    ''' False when the setting is empty, the file is missing or the database does not open.
+    ''' False when the setting is empty (the program is not installed: nothing is said), or when the
+    ''' file it names is missing or does not open (a message names the file and the setting).
     ''' </summary>
     Private Function ApriDBOrigine(ByRef Connessione As ADODB.Connection, ByVal Impostazione As String) As Boolean
         Dim Percorso As String = GetSetting("Spesometro2016", "Costanti", Impostazione, "")
-        If Percorso = "" OrElse Not System.IO.File.Exists(Percorso) Then Return False
+        If Percorso = "" Then Return False
         Try
+            If Not System.IO.File.Exists(Percorso) Then Throw New System.IO.FileNotFoundException("file non trovato")
             Connessione = New ADODB.Connection
             Connessione.ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & Percorso & ";"
             Connessione.Open()
             Return True
         Catch ex As Exception
+            MsgBox("Impossibile aprire l'archivio " & Percorso & " (impostazione Spesometro2016\Costanti\" & Impostazione & "): " & ex.Message, MsgBoxStyle.Exclamation, "Archivio di origine")
             Return False
         End Try
     End Function
@@ -226,14 +229,15 @@ Errori:
     End Function
 
     ''' <summary>
-    ''' Opens a file or an internet address with the program the desktop associates with it.
+    ''' Opens a file or an internet address with the program the desktop associates with it. When
+    ''' there is none, a message names the file or address; the caller goes on.
     ''' </summary>
     Public Sub ApriLink(ByVal Link As String)
-        On Error GoTo Errori
-        System.Diagnostics.Process.Start(Link)
-        Exit Sub
-Errori:
-        If GestioneERRORE(Err.Number, Err.Description, "ApriLink " & Link) <> "N" Then Resume Next
+        Try
+            System.Diagnostics.Process.Start(Link)
+        Catch ex As Exception
+            MsgBox("Impossibile aprire " & Link & ": " & ex.Message, MsgBoxStyle.Exclamation, "Apri")
+        End Try
     End Sub
 
     ''' <summary>

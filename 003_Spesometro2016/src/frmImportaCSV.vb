@@ -124,7 +124,7 @@ Public Class frmImportaCSV
                 tslIntestazione$ = tslIntestazione & "1) Codice Fiscale del Cliente" & pSeparatore
                 tslIntestazione$ = tslIntestazione & "2) N. delle operazioni" & pSeparatore
                 tslIntestazione$ = tslIntestazione & "3) Importo complessivo" & pSeparatore
-                tslIntestazione$ = tslIntestazione & "4) Noleggio Leasing" & pSeparatore
+                tslIntestazione$ = tslIntestazione & "4) Noleggio Leasing"
 
                 entrVetCampi(1) = "AAAAAA99A99A999A;"
                 entrVetCampi(2) = "9999;"
@@ -168,7 +168,7 @@ Public Class frmImportaCSV
                 tslIntestazione$ = tslIntestazione & "6.2) Pass. Tot.imposta" & pSeparatore
                 tslIntestazione$ = tslIntestazione & "7.1) Pass. Oper. con IVA non esposta" & pSeparatore
                 tslIntestazione$ = tslIntestazione & "8.1) Pass. Tot. note di variazione" & pSeparatore
-                tslIntestazione$ = tslIntestazione & "8.2) Pass. Tot imposta note di variazione." & pSeparatore
+                tslIntestazione$ = tslIntestazione & "8.2) Pass. Tot imposta note di variazione."
 
                 ' These placeholder widths equal the VBL lengths the import applies to the same
                 ' columns: 24, 20, 10, 40, 2, 3, 60, 40, 3, 40 and 16, then 1 for each flag and 9
@@ -223,7 +223,7 @@ Public Class frmImportaCSV
                 tslIntestazione$ = tslIntestazione & "8) Data registr." & pSeparatore
                 tslIntestazione$ = tslIntestazione & "9) N. Fatt./Doc.Riep." & pSeparatore
                 tslIntestazione$ = tslIntestazione & "10) Importo" & pSeparatore
-                tslIntestazione$ = tslIntestazione & "11) Imposta" & pSeparatore
+                tslIntestazione$ = tslIntestazione & "11) Imposta"
 
 
                 entrVetCampi(1) = "99999999999;" ' P.Iva.
@@ -257,7 +257,7 @@ Public Class frmImportaCSV
                 tslIntestazione$ = tslIntestazione & "4) Data registr." & pSeparatore
                 tslIntestazione$ = tslIntestazione & "5) N. Nota" & pSeparatore
                 tslIntestazione$ = tslIntestazione & "6) Importo" & pSeparatore
-                tslIntestazione$ = tslIntestazione & "7) Imposta" & pSeparatore
+                tslIntestazione$ = tslIntestazione & "7) Imposta"
 
 
                 entrVetCampi(1) = "99999999999;" ' P.Iva.
@@ -284,7 +284,7 @@ Public Class frmImportaCSV
                 tslIntestazione$ = tslIntestazione & "1) Codice fiscale cliente" & pSeparatore
                 tslIntestazione$ = tslIntestazione & "2) Data operazione" & pSeparatore
                 tslIntestazione$ = tslIntestazione & "3) Importo compl." & pSeparatore
-                tslIntestazione$ = tslIntestazione & "4) Noleggio Leasing" & pSeparatore
+                tslIntestazione$ = tslIntestazione & "4) Noleggio Leasing"
 
 
                 entrVetCampi(1) = "AAAAAA99A99A999A;"  ' Cod. Fiscale.
@@ -313,7 +313,7 @@ Public Class frmImportaCSV
                 tslIntestazione$ = tslIntestazione & "6) Oper.in reverse charge" & pSeparatore
                 tslIntestazione$ = tslIntestazione & "7) Auto Fattura" & pSeparatore
                 tslIntestazione$ = tslIntestazione & "8) Importo" & pSeparatore
-                tslIntestazione$ = tslIntestazione & "9) Imposta" & pSeparatore
+                tslIntestazione$ = tslIntestazione & "9) Imposta"
 
                 entrVetCampi(1) = "99999999999;" ' P.Iva.
                 entrVetCampi(2) = "X;" ' Docum. Ripeil.
@@ -342,7 +342,7 @@ Public Class frmImportaCSV
                 tslIntestazione$ = tslIntestazione & "2) Data documento" & pSeparatore
                 tslIntestazione$ = tslIntestazione & "3) Data registr." & pSeparatore
                 tslIntestazione$ = tslIntestazione & "4) Importo" & pSeparatore
-                tslIntestazione$ = tslIntestazione & "5) Imposta" & pSeparatore
+                tslIntestazione$ = tslIntestazione & "5) Imposta"
 
                 entrVetCampi(1) = "99999999999;" ' P.Iva.
                 entrVetCampi(2) = "GG/MM/AAAA;" 'Data documento
@@ -378,7 +378,7 @@ Public Class frmImportaCSV
                 tslIntestazione$ = tslIntestazione & "13) N.Fattura" & pSeparatore
                 tslIntestazione$ = tslIntestazione & "14) Noleggio Leasing" & pSeparatore
                 tslIntestazione$ = tslIntestazione & "15) Importo" & pSeparatore
-                tslIntestazione$ = tslIntestazione & "16) Imposta" & pSeparatore
+                tslIntestazione$ = tslIntestazione & "16) Imposta"
 
                 entrVetCampi(1) = "AAAAAAAAAAAAAAAAAAAAAAAA;"
                 entrVetCampi(2) = "AAAAAAAAAAAAAAAAAAAA;"
@@ -421,7 +421,7 @@ Public Class frmImportaCSV
                 tslIntestazione$ = tslIntestazione & "10) Data reg.fatura" & pSeparatore
                 tslIntestazione$ = tslIntestazione & "11) N.Fattura" & pSeparatore
                 tslIntestazione$ = tslIntestazione & "12) Imponibile/Importo" & pSeparatore
-                tslIntestazione$ = tslIntestazione & "13) Imposta" & pSeparatore
+                tslIntestazione$ = tslIntestazione & "13) Imposta"
 
                 entrVetCampi(1) = "AAAAAAAAAAAAAAAAAAAAAAAA;"
                 entrVetCampi(2) = "AAAAAAAAAAAAAAAAAAAA;"
@@ -466,7 +466,7 @@ Public Class frmImportaCSV
                 tslIntestazione$ = tslIntestazione & "13) Data reg.fatura" & pSeparatore
                 tslIntestazione$ = tslIntestazione & "14) N.Fattura" & pSeparatore
                 tslIntestazione$ = tslIntestazione & "15) Importo" & pSeparatore
-                tslIntestazione$ = tslIntestazione & "16) Imposta" & pSeparatore
+                tslIntestazione$ = tslIntestazione & "16) Imposta"
 
                 entrVetCampi(1) = "AAAAAAAAAAAAAAAAAAAAAAAA;"
                 entrVetCampi(2) = "AAAAAAAAAAAAAAAAAAAA;"

@@ -318,7 +318,8 @@ Public Class frmImportaFile
                                             TipoDati = ""
 
                                             ' Year 2015 takes the annual path, keyed on year and
-                                            ' data type A or D. Any other year takes the periodic
+                                            ' data type A or D; aggregated data with neither FA nor
+                                            ' SA is the BL-only return (BL). Any other year takes the periodic
                                             ' path, keyed on year, the period at column 380 and
                                             ' data type BL or SE. If both flags at columns 116 and
                                             ' 117 are "1", the second one wins. If neither is set,
@@ -327,7 +328,7 @@ Public Class frmImportaFile
                                             If TestoRecord(39) = CStr(2015) Then
 
                                                 If TestoRecord(13) = "1" Then
-                                                    TipoDati = "A"
+                                                    TipoDati = If(TestoRecord(15) & TestoRecord(16) = "00", "BL", "A")
                                                 End If
                                                 If TestoRecord(14) = "1" Then
                                                     TipoDati = "D"
@@ -510,34 +511,35 @@ Public Class frmImportaFile
                                                 ' 16-character value. CLng is applied directly, so a
                                                 ' matching code with a blank or non-numeric value
                                                 ' raises an error that the outer handler catches.
+                                                ' Each total is zeroed at field 1 and set where its code is.
                                                 For ContaLunghezza = 1 To 75
-                                                    If Trim(Mid(NQuadroC(ContaLunghezza), 1, 8)) = "TA001001" Then rs("FA001").Value = CLng(Trim(Mid(NQuadroC(ContaLunghezza), 9, 16))) Else rs("FA001").Value = 0
+                                                    If Trim(Mid(NQuadroC(ContaLunghezza), 1, 8)) = "TA001001" Then rs("FA001").Value = CLng(Trim(Mid(NQuadroC(ContaLunghezza), 9, 16))) Else If ContaLunghezza = 1 Then rs("FA001").Value = 0
 
-                                                    If Trim(Mid(NQuadroC(ContaLunghezza), 1, 8)) = "TA002001" Then rs("SA002").Value = CLng(Trim(Mid(NQuadroC(ContaLunghezza), 9, 16))) Else rs("SA002").Value = 0
+                                                    If Trim(Mid(NQuadroC(ContaLunghezza), 1, 8)) = "TA002001" Then rs("SA002").Value = CLng(Trim(Mid(NQuadroC(ContaLunghezza), 9, 16))) Else If ContaLunghezza = 1 Then rs("SA002").Value = 0
 
-                                                    If Trim(Mid(NQuadroC(ContaLunghezza), 1, 8)) = "TA003001" Then rs("BL003_1").Value = CLng(Trim(Mid(NQuadroC(ContaLunghezza), 9, 16))) Else rs("BL003_1").Value = 0
-                                                    If Trim(Mid(NQuadroC(ContaLunghezza), 1, 8)) = "TA003002" Then rs("BL003_2").Value = CLng(Trim(Mid(NQuadroC(ContaLunghezza), 9, 16))) Else rs("BL003_2").Value = 0
-                                                    If Trim(Mid(NQuadroC(ContaLunghezza), 1, 8)) = "TA003003" Then rs("BL003_3").Value = CLng(Trim(Mid(NQuadroC(ContaLunghezza), 9, 16))) Else rs("BL003_3").Value = 0
+                                                    If Trim(Mid(NQuadroC(ContaLunghezza), 1, 8)) = "TA003001" Then rs("BL003_1").Value = CLng(Trim(Mid(NQuadroC(ContaLunghezza), 9, 16))) Else If ContaLunghezza = 1 Then rs("BL003_1").Value = 0
+                                                    If Trim(Mid(NQuadroC(ContaLunghezza), 1, 8)) = "TA003002" Then rs("BL003_2").Value = CLng(Trim(Mid(NQuadroC(ContaLunghezza), 9, 16))) Else If ContaLunghezza = 1 Then rs("BL003_2").Value = 0
+                                                    If Trim(Mid(NQuadroC(ContaLunghezza), 1, 8)) = "TA003003" Then rs("BL003_3").Value = CLng(Trim(Mid(NQuadroC(ContaLunghezza), 9, 16))) Else If ContaLunghezza = 1 Then rs("BL003_3").Value = 0
 
-                                                    If Trim(Mid(NQuadroC(ContaLunghezza), 1, 8)) = "TA004001" Then rs("FE004_1").Value = CLng(Trim(Mid(NQuadroC(ContaLunghezza), 9, 16))) Else rs("FE004_1").Value = 0
+                                                    If Trim(Mid(NQuadroC(ContaLunghezza), 1, 8)) = "TA004001" Then rs("FE004_1").Value = CLng(Trim(Mid(NQuadroC(ContaLunghezza), 9, 16))) Else If ContaLunghezza = 1 Then rs("FE004_1").Value = 0
 
-                                                    If Trim(Mid(NQuadroC(ContaLunghezza), 1, 8)) = "TA004002" Then rs("FE004_2").Value = CLng(Trim(Mid(NQuadroC(ContaLunghezza), 9, 16))) Else rs("FE004_2").Value = 0
+                                                    If Trim(Mid(NQuadroC(ContaLunghezza), 1, 8)) = "TA004002" Then rs("FE004_2").Value = CLng(Trim(Mid(NQuadroC(ContaLunghezza), 9, 16))) Else If ContaLunghezza = 1 Then rs("FE004_2").Value = 0
 
 
-                                                    If Trim(Mid(NQuadroC(ContaLunghezza), 1, 8)) = "TA005001" Then rs("FR005_1").Value = CLng(Trim(Mid(NQuadroC(ContaLunghezza), 9, 16))) Else rs("FR005_1").Value = 0
-                                                    If Trim(Mid(NQuadroC(ContaLunghezza), 1, 8)) = "TA005002" Then rs("FR005_2").Value = CLng(Trim(Mid(NQuadroC(ContaLunghezza), 9, 16))) Else rs("FR005_2").Value = 0
+                                                    If Trim(Mid(NQuadroC(ContaLunghezza), 1, 8)) = "TA005001" Then rs("FR005_1").Value = CLng(Trim(Mid(NQuadroC(ContaLunghezza), 9, 16))) Else If ContaLunghezza = 1 Then rs("FR005_1").Value = 0
+                                                    If Trim(Mid(NQuadroC(ContaLunghezza), 1, 8)) = "TA005002" Then rs("FR005_2").Value = CLng(Trim(Mid(NQuadroC(ContaLunghezza), 9, 16))) Else If ContaLunghezza = 1 Then rs("FR005_2").Value = 0
 
-                                                    If Trim(Mid(NQuadroC(ContaLunghezza), 1, 8)) = "TA006001" Then rs("NE006").Value = CLng(Trim(Mid(NQuadroC(ContaLunghezza), 9, 16))) Else rs("NE006").Value = 0
+                                                    If Trim(Mid(NQuadroC(ContaLunghezza), 1, 8)) = "TA006001" Then rs("NE006").Value = CLng(Trim(Mid(NQuadroC(ContaLunghezza), 9, 16))) Else If ContaLunghezza = 1 Then rs("NE006").Value = 0
 
-                                                    If Trim(Mid(NQuadroC(ContaLunghezza), 1, 8)) = "TA007001" Then rs("NR007").Value = CLng(Trim(Mid(NQuadroC(ContaLunghezza), 9, 16))) Else rs("NR007").Value = 0
+                                                    If Trim(Mid(NQuadroC(ContaLunghezza), 1, 8)) = "TA007001" Then rs("NR007").Value = CLng(Trim(Mid(NQuadroC(ContaLunghezza), 9, 16))) Else If ContaLunghezza = 1 Then rs("NR007").Value = 0
 
-                                                    If Trim(Mid(NQuadroC(ContaLunghezza), 1, 8)) = "TA008001" Then rs("DF008").Value = CLng(Trim(Mid(NQuadroC(ContaLunghezza), 9, 16))) Else rs("DF008").Value = 0
+                                                    If Trim(Mid(NQuadroC(ContaLunghezza), 1, 8)) = "TA008001" Then rs("DF008").Value = CLng(Trim(Mid(NQuadroC(ContaLunghezza), 9, 16))) Else If ContaLunghezza = 1 Then rs("DF008").Value = 0
 
-                                                    If Trim(Mid(NQuadroC(ContaLunghezza), 1, 8)) = "TA009001" Then rs("FN009").Value = CLng(Trim(Mid(NQuadroC(ContaLunghezza), 9, 16))) Else rs("FN009").Value = 0
+                                                    If Trim(Mid(NQuadroC(ContaLunghezza), 1, 8)) = "TA009001" Then rs("FN009").Value = CLng(Trim(Mid(NQuadroC(ContaLunghezza), 9, 16))) Else If ContaLunghezza = 1 Then rs("FN009").Value = 0
 
-                                                    If Trim(Mid(NQuadroC(ContaLunghezza), 1, 8)) = "TA010001" Then rs("SE010").Value = CLng(Trim(Mid(NQuadroC(ContaLunghezza), 9, 16))) Else rs("SE010").Value = 0
+                                                    If Trim(Mid(NQuadroC(ContaLunghezza), 1, 8)) = "TA010001" Then rs("SE010").Value = CLng(Trim(Mid(NQuadroC(ContaLunghezza), 9, 16))) Else If ContaLunghezza = 1 Then rs("SE010").Value = 0
 
-                                                    If Trim(Mid(NQuadroC(ContaLunghezza), 1, 8)) = "TA011001" Then rs("TU011").Value = CLng(Trim(Mid(NQuadroC(ContaLunghezza), 9, 16))) Else rs("TU011").Value = 0
+                                                    If Trim(Mid(NQuadroC(ContaLunghezza), 1, 8)) = "TA011001" Then rs("TU011").Value = CLng(Trim(Mid(NQuadroC(ContaLunghezza), 9, 16))) Else If ContaLunghezza = 1 Then rs("TU011").Value = 0
                                                 Next
 
                                             End If
@@ -610,20 +612,20 @@ Public Class frmImportaFile
                                                                 If BLModNQuadro.BLCampo = 1001 Then
                                                                     ' Text slots 1, 2, 4, 7, 8 and 10 may be split over
                                                                     ' several 16-character fields. Each piece is
-                                                                    ' appended with every "+" removed. Example:
+                                                                    ' appended without its leading "+". Example:
                                                                     ' "ABCDEFGHIJKLMNOP" followed by "+QRST" gives
                                                                     ' "ABCDEFGHIJKLMNOPQRST".
-                                                                    NQuadroBL_impo(1) = NQuadroBL_impo(1) & Replace(BLModNQuadro.BLDato, "+", "")
+                                                                    NQuadroBL_impo(1) = NQuadroBL_impo(1) & Mid(BLModNQuadro.BLDato, If(Mid(BLModNQuadro.BLDato, 1, 1) = "+", 2, 1))
                                                                 End If
                                                                 If BLModNQuadro.BLCampo = 1002 Then
-                                                                    NQuadroBL_impo(2) = NQuadroBL_impo(2) & Replace(BLModNQuadro.BLDato, "+", "")
+                                                                    NQuadroBL_impo(2) = NQuadroBL_impo(2) & Mid(BLModNQuadro.BLDato, If(Mid(BLModNQuadro.BLDato, 1, 1) = "+", 2, 1))
                                                                 End If
                                                                 If BLModNQuadro.BLCampo = 1003 Then
                                                                     NQuadroBL_impo(3) = BLModNQuadro.BLDato
                                                                 End If
 
                                                                 If BLModNQuadro.BLCampo = 1004 Then
-                                                                    NQuadroBL_impo(4) = NQuadroBL_impo(4) & Replace(BLModNQuadro.BLDato, "+", "")
+                                                                    NQuadroBL_impo(4) = NQuadroBL_impo(4) & Mid(BLModNQuadro.BLDato, If(Mid(BLModNQuadro.BLDato, 1, 1) = "+", 2, 1))
                                                                 End If
 
                                                                 If BLModNQuadro.BLCampo = 1005 Then
@@ -633,16 +635,16 @@ Public Class frmImportaFile
                                                                     NQuadroBL_impo(6) = BLModNQuadro.BLDato
                                                                 End If
                                                                 If BLModNQuadro.BLCampo = 1007 Then
-                                                                    NQuadroBL_impo(7) = NQuadroBL_impo(7) & Replace(BLModNQuadro.BLDato, "+", "")
+                                                                    NQuadroBL_impo(7) = NQuadroBL_impo(7) & Mid(BLModNQuadro.BLDato, If(Mid(BLModNQuadro.BLDato, 1, 1) = "+", 2, 1))
                                                                 End If
                                                                 If BLModNQuadro.BLCampo = 1008 Then
-                                                                    NQuadroBL_impo(8) = NQuadroBL_impo(8) & Replace(BLModNQuadro.BLDato, "+", "")
+                                                                    NQuadroBL_impo(8) = NQuadroBL_impo(8) & Mid(BLModNQuadro.BLDato, If(Mid(BLModNQuadro.BLDato, 1, 1) = "+", 2, 1))
                                                                 End If
                                                                 If BLModNQuadro.BLCampo = 1009 Then
                                                                     NQuadroBL_impo(9) = BLModNQuadro.BLDato
                                                                 End If
                                                                 If BLModNQuadro.BLCampo = 1010 Then
-                                                                    NQuadroBL_impo(10) = NQuadroBL_impo(10) & Replace(BLModNQuadro.BLDato, "+", "")
+                                                                    NQuadroBL_impo(10) = NQuadroBL_impo(10) & Mid(BLModNQuadro.BLDato, If(Mid(BLModNQuadro.BLDato, 1, 1) = "+", 2, 1))
                                                                 End If
 
                                                                 If BLModNQuadro.BLCampo = 2001 Then
@@ -821,7 +823,7 @@ Public Class frmImportaFile
                                                                         ' slot keeps the last value seen.
                                                                         Select Case ContatoreNQuadro
                                                                             Case 1, 2, 4, 7, 8, 10
-                                                                                NQuadroFN_impo(ContatoreNQuadro) = NQuadroFN_impo(ContatoreNQuadro) & Replace(FNModNQuadro.FNDato, "+", "")
+                                                                                NQuadroFN_impo(ContatoreNQuadro) = NQuadroFN_impo(ContatoreNQuadro) & Mid(FNModNQuadro.FNDato, If(Mid(FNModNQuadro.FNDato, 1, 1) = "+", 2, 1))
                                                                             Case Else
                                                                                 NQuadroFN_impo(ContatoreNQuadro) = FNModNQuadro.FNDato
                                                                         End Select
@@ -849,7 +851,7 @@ Public Class frmImportaFile
                                                                         ' slot keeps the last value seen.
                                                                         Select Case ContatoreNQuadro
                                                                             Case 1, 2, 4, 6, 8
-                                                                                NQuadroTU_impo(ContatoreNQuadro) = NQuadroTU_impo(ContatoreNQuadro) & Replace(TUModNQuadro.TUDato, "+", "")
+                                                                                NQuadroTU_impo(ContatoreNQuadro) = NQuadroTU_impo(ContatoreNQuadro) & Mid(TUModNQuadro.TUDato, If(Mid(TUModNQuadro.TUDato, 1, 1) = "+", 2, 1))
                                                                             Case Else
                                                                                 NQuadroTU_impo(ContatoreNQuadro) = TUModNQuadro.TUDato
                                                                         End Select
@@ -877,7 +879,7 @@ Public Class frmImportaFile
                                                                         ' slots as FN.
                                                                         Select Case ContatoreNQuadro
                                                                             Case 1, 2, 4, 7, 8, 10
-                                                                                NQuadroSE_impo(ContatoreNQuadro) = NQuadroSE_impo(ContatoreNQuadro) & Replace(SEModNQuadro.SEDato, "+", "")
+                                                                                NQuadroSE_impo(ContatoreNQuadro) = NQuadroSE_impo(ContatoreNQuadro) & Mid(SEModNQuadro.SEDato, If(Mid(SEModNQuadro.SEDato, 1, 1) = "+", 2, 1))
                                                                             Case Else
                                                                                 NQuadroSE_impo(ContatoreNQuadro) = SEModNQuadro.SEDato
                                                                         End Select

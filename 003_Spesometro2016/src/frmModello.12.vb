@@ -28,7 +28,8 @@ Partial Public Class frmModello
         rs.Open("SELECT TOP 1 * FROM [AB_FRONTESPIZIO] WHERE CodiceAna='" & Replace(CodAnaAzienda, "'", "''") & "' AND TIPO_DATI='" & Replace(TipoDati_A_D_BL_SE, "'", "''") & "' ORDER BY ANNO DESC, MESE DESC", Base, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
         If Not rs.EOF = True Then
             If TipoDati_A_D_BL_SE = "BL" Then
-                ' A null MESE leaves the period controls unchanged.
+                ' A null MESE, or one neither quarterly nor numeric (the "" that Salva writes for
+                ' BL), leaves the period controls unchanged.
                 If Not IsDBNull(rs.Fields("MESE").Value) Then
                     ' A MESE starting with "T" marks a quarterly filing, so the next quarter is
                     ' proposed; T4 wraps round to quarter 1, month 01.
@@ -49,7 +50,7 @@ Partial Public Class frmModello
                                 udTrimestre.Text = "1"
                                 udMese.Text = "01"
                         End Select
-                    Else
+                    ElseIf IsNumeric(rs.Fields("MESE").Value) Then
                         optPeriodo2.Checked = False
                         optPeriodo1.Checked = True
                         ' The next month is the saved month plus one, e.g. "03" gives "04".

@@ -13,6 +13,9 @@ Public Class frmPrintPreview
         Dim dlgStampa As New PrintDialog
         dlgStampa.Document = ppcAnteprima.Document
         If dlgStampa.ShowDialog(Me) = System.Windows.Forms.DialogResult.OK Then
+            ' The preview may leave its own controller on the document (Mono does), which would
+            ' only draw the pages again on screen.
+            ppcAnteprima.Document.PrintController = New PrintControllerWithStatusDialog(New System.Drawing.Printing.StandardPrintController)
             ppcAnteprima.Document.Print()
         End If
     End Sub

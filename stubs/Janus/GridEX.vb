@@ -3,7 +3,8 @@
 '
 ' RootTable.Columns decide what the grid shows and in which order. Bound (SetDataBinding, or
 ' DataSource + DataMember naming a DataTable), the rows are the table's rows that are not deleted,
-' as read at binding time or by the last Refetch; a cell reads and writes the DataRow field its
+' as read at binding time or by the last Refetch, and those added to the table since (shown at once,
+' as the real grid follows its table); a cell reads and writes the DataRow field its
 ' column's DataMember names. Unbound, AddItem appends a row holding its own values.
 ' Row is the current row's position; SelectedItems holds the current row.
 
@@ -759,7 +760,9 @@ Namespace Janus.Windows.GridEX
             ElseIf TypeOf mDataSource Is DataView Then
                 table = DirectCast(mDataSource, DataView).Table
             End If
+            If mDataTable IsNot Nothing Then RemoveHandler mDataTable.RowChanged, AddressOf TableRowChanged
             mDataTable = table
+            If table IsNot Nothing Then AddHandler table.RowChanged, AddressOf TableRowChanged
             If table IsNot Nothing AndAlso mRootTable.Columns.Count = 0 Then
                 For Each dc As DataColumn In table.Columns
                     mRootTable.Columns.Add(dc.ColumnName).DataMember = dc.ColumnName
@@ -767,6 +770,23 @@ Namespace Janus.Windows.GridEX
             End If
             mPosition = -1
             Refetch()
+        End Sub
+
+        ' A row added to the bound table shows at once (RowCount counts it), and its values as they are set.
+        Private Sub TableRowChanged(ByVal sender As Object, ByVal e As DataRowChangeEventArgs)
+            If e.Action = DataRowAction.Add Then
+                Dim r As New GridEXRow(Me, e.Row)
+                r.Index = mRows.Count
+                mRows.Add(r)
+                If MyBase.Columns.Count > 0 Then
+                    mSyncing = True
+                    MyBase.Rows.Add(DisplayValues(r))
+                    mSyncing = False
+                End If
+            ElseIf e.Action = DataRowAction.Change Then
+                Dim r As GridEXRow = mRows.FindLast(Function(x) x.DataRow Is e.Row)
+                If r IsNot Nothing Then ShowRow(r)
+            End If
         End Sub
 
         Private Sub LoadLayout(ByVal layout As String)

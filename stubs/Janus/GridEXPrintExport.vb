@@ -76,11 +76,24 @@ Namespace Janus.Windows.GridEX
             Dim box As New RectangleF(area.Left, y, area.Width, font.GetHeight(g) + 2)
             Using fmt As New StringFormat()
                 fmt.Alignment = StringAlignment.Near
-                g.DrawString(left, font, Brushes.Black, box, fmt)
+                Scrivi(g, left, font, box, fmt)
                 fmt.Alignment = StringAlignment.Center
-                g.DrawString(center, font, Brushes.Black, box, fmt)
+                Scrivi(g, center, font, box, fmt)
                 fmt.Alignment = StringAlignment.Far
-                g.DrawString(right, font, Brushes.Black, box, fmt)
+                Scrivi(g, right, font, box, fmt)
+            End Using
+        End Sub
+
+        ''' <summary>
+        ''' Text as filled outlines: Mono's printer output (libgdiplus' PostScript) drops text drawn
+        ''' with DrawString, and keeps paths.
+        ''' </summary>
+        Private Shared Sub Scrivi(ByVal g As Graphics, ByVal text As String, ByVal font As Font, ByVal box As RectangleF, ByVal fmt As StringFormat)
+            If String.IsNullOrEmpty(text) Then Return
+            Dim em As Single = font.GetHeight(g) * font.FontFamily.GetEmHeight(font.Style) / font.FontFamily.GetLineSpacing(font.Style)
+            Using path As New Drawing2D.GraphicsPath()
+                path.AddString(text, font.FontFamily, font.Style, em, box, fmt)
+                g.FillPath(Brushes.Black, path)
             End Using
         End Sub
 
@@ -108,7 +121,7 @@ Namespace Janus.Windows.GridEX
                         fmt.Alignment = StringAlignment.Near
                 End Select
                 fmt.LineAlignment = StringAlignment.Center
-                g.DrawString(text, font, Brushes.Black, RectangleF.Inflate(cell, -2, 0), fmt)
+                Scrivi(g, text, font, RectangleF.Inflate(cell, -2, 0), fmt)
                 x += widths(i)
             Next
         End Sub

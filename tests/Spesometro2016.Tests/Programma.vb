@@ -16,8 +16,14 @@ Public Class Programma
 
     Public Sub New()
         IO.Directory.CreateDirectory(Cartella)
+        ' Mono's file dialogs open on the desktop and won't close while its folder is missing.
+        IO.Directory.CreateDirectory(Environment.GetFolderPath(Environment.SpecialFolder.Desktop))
         SaveSetting("Spesometro2016", "Costanti", "Connessione", IO.Path.Combine(Cartella, "dati.db"))
         MyApplication.ApriDatabase()
+        ' As at the start: no company chosen yet, so none linked to another program (no import offers).
+        Spesometro2016.basModulo.AziendaAbaco = False
+        Spesometro2016.basModulo.AziendaGestionale = False
+        Spesometro2016.basModulo.AziendaParcellazione = False
         AddHandler Timer.Tick, AddressOf Rispondi
         Timer.Start()
     End Sub
@@ -66,6 +72,8 @@ Public Class Programma
     End Function
 
     Private Sub Rispondi(ByVal sender As Object, ByVal e As EventArgs)
+        ' A dialog hidden after its ShowDialog (the program's default instance) may show again.
+        Gestite.RemoveWhere(Function(f) Not f.Visible)
         For Each Finestra As Form In Application.OpenForms.Cast(Of Form)().ToList()
             If Not Finestra.Visible OrElse Gestite.Contains(Finestra) Then Continue For
             If Finestra.GetType().Name = "MessageBoxForm" Then
