@@ -29,6 +29,16 @@ Partial Public Class frmModello
             If Not IsDBNull(rsSource.Fields("DATAIMPEGNO").Value) Then txtDATAIMPEGNO.Text = rsSource.Fields("DATAIMPEGNO").Value
             If Not IsDBNull(rsSource.Fields("MESE").Value) Then
                 Ok = rsSource.Fields("MESE").Value
+                ' The period as Salva writes it: "T" plus the quarter, or the month; "" leaves it as it is.
+                If Mid(Ok, 1, 1) = "T" Then
+                    optPeriodo1.Checked = False
+                    optPeriodo2.Checked = True
+                    udTrimestre.Text = Mid(Ok, 2)
+                ElseIf IsNumeric(Ok) Then
+                    optPeriodo2.Checked = False
+                    optPeriodo1.Checked = True
+                    udMese.Text = Ok
+                End If
             Else
                 Ok = "01"
             End If

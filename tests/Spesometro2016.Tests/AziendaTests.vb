@@ -163,7 +163,7 @@ Public Class AziendaTests
     End Sub
 
     ' BL opens only its section; SE goes through frmSceltaModello: a new one first, then the saved
-    ' one chosen in frmRicerca("Modelli").
+    ' one chosen in frmRicerca("Modelli"), which reopens with its own month or quarter.
     <Fact>
     Public Sub BL_E_SE_NuovoPoiEsistente()
         Using p As New Programma
@@ -204,24 +204,39 @@ Public Class AziendaTests
             End Sub)
             Programma.Comando(m, "cmdInserisci")
             Assert.Equal(1, m.rptcSE.RowCount)
+            m.udMese.Text = "03"
             SalvaEChiudi(p, m)
 
-            f = Azienda()
-            Assert.True(f.optSE.Checked)
-            p.Quando(Of Spesometro2016.frmSceltaModello)(Sub(s)
-                s.optEsistente.Checked = True
-                s.cmdOK.PerformClick()
-            End Sub)
+            ' The saved return reopens with its own period: the month, or "T" and the quarter.
             Dim Modelli As Integer = 0
-            p.Quando(Of Spesometro2016.frmRicerca)(Sub(r)
-                Modelli = r.rptcRicerca.RowCount
-                r.cmdOK.PerformClick()
-            End Sub)
-            f.cmdSpesometro.PerformClick()
-            m = Modello()
+            Dim Riapri As Func(Of Spesometro2016.frmModello) = Function()
+                f = Azienda()
+                Assert.True(f.optSE.Checked)
+                p.Quando(Of Spesometro2016.frmSceltaModello)(Sub(s)
+                    s.optEsistente.Checked = True
+                    s.cmdOK.PerformClick()
+                End Sub)
+                p.Quando(Of Spesometro2016.frmRicerca)(Sub(r)
+                    Modelli = r.rptcRicerca.RowCount
+                    r.cmdOK.PerformClick()
+                End Sub)
+                f.cmdSpesometro.PerformClick()
+                Return Modello()
+            End Function
+            m = Riapri()
             Assert.Equal(1, Modelli)
             Assert.Equal(Conta("SELECT ID FROM AB_FRONTESPIZIO WHERE TIPO_DATI='SE'").ToString(), m.lblID.Text)
             Assert.Equal("S1", m.rptcSE.GetRow(0).Cells(14).Value)
+            Assert.True(m.optPeriodo1.Checked)
+            Assert.Equal("03", m.udMese.Text)
+            SalvaEChiudi(p, m)
+            Dim rs As ADODB.Recordset = Programma.Leggi("SELECT MESE FROM AB_FRONTESPIZIO WHERE TIPO_DATI='SE'")
+            Assert.Equal("03", rs.Fields("MESE").Value)
+            rs.Close()
+            Spesometro2016.basModulo.Base.Execute("UPDATE AB_FRONTESPIZIO SET MESE='T2' WHERE TIPO_DATI='SE'")
+            m = Riapri()
+            Assert.True(m.optPeriodo2.Checked)
+            Assert.Equal("2", m.udTrimestre.Text)
             Assert.Equal(0, p.Messaggi.Where(Function(t) t.Contains("Errore")).Count())
         End Using
     End Sub
