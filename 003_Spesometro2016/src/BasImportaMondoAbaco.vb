@@ -881,6 +881,7 @@ Partial Module basImportaZallaFen
 
             ' The header Recordset is closed so that SE can reopen the same object.
             rstVEN.Close() 'chiudo il recordset della testata di vendita
+            frmModello.CalcolaTotali(rpt)
 
 
             '######################

@@ -925,6 +925,7 @@ errImportaAggregati:
                 Loop
                 MovimentoQuery.Close()
             End If
+            frmModello.CalcolaTotali(Griglia)
 
             NRegistri = 0
             AziendaQuery.Open("SELECT NRegistriIVAVendite FROM Aziende WHERE CODICEAZ='" & SqlTesto(CodAnaAzienda) & "'", BaseJalvevio, 1, 1)
@@ -1055,6 +1056,7 @@ errImportaAggregati:
                 Loop
                 MovimentoQuery.Close()
             Next
+            frmModello.CalcolaTotali(Griglia)
 
             NRegistri = 0
             AziendaQuery.Open("SELECT NRegistriIVAAcquisti FROM Aziende WHERE CODICEAZ='" & SqlTesto(CodAnaAzienda) & "'", BaseJalvevio, 1, 1)

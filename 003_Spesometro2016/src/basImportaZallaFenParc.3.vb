@@ -636,6 +636,7 @@ Partial Module basImportaZallaFenParc
                 rsTestata.MoveNext()
             End While
             rsTestata.Close()
+            frmModello.CalcolaTotali(gridexFE)
 
 
             'SELEZIONA LE DOGANE RICEVUTE E SCARICO PER RESIDENTI

@@ -127,6 +127,15 @@ Public Class ImportazioniTests
         Return String.Join("|", Testo)
     End Function
 
+    ''' <summary>Saves the return (no formal check); its DF and FN marks and counts as stored.</summary>
+    Private Shared Function SalvaDFFN(ByVal p As Programma, ByVal Modello As Spesometro2016.frmModello) As String
+        p.Risposta(DialogResult.No)
+        Programma.Comando(Modello, "cmdSalva")
+        Dim rs As ADODB.Recordset = Programma.Leggi("SELECT DF, DF008, FN, FN009 FROM AB_FRONTESPIZIO")
+        SalvaDFFN = String.Join(";", {rs.Fields("DF").Value, rs.Fields("DF008").Value, rs.Fields("FN").Value, rs.Fields("FN009").Value})
+        rs.Close()
+    End Function
+
     <Fact>
     Public Sub Abaco_A_DallOffertaSulNuovoModello_RigheFASABL()
         Using p As New Programma, o As New Origini(p)
@@ -173,6 +182,7 @@ Public Class ImportazioniTests
             Assert.Equal("ACME SA;071;VIA CENTRALE 1;A2;2000", Righe(Modello.rptcFN, 7, 9, 10, 13, 15))
             Assert.Equal("ACME SA;071;X9;300", Righe(Modello.rptcSE, 7, 9, 14, 15))
             Assert.Matches("^Impossibile aprire .*abacospesometro2016.txt", p.Messaggi(p.Messaggi.Count - 2))
+            Assert.Equal("True;1;True;1", SalvaDFFN(p, Modello))
         End Using
     End Sub
 
@@ -189,6 +199,7 @@ Public Class ImportazioniTests
             Assert.Equal("ACME SA;071;VIA CENTRALE 1;2;2000", Righe(Modello.rptcFN, 7, 9, 10, 13, 15))
             Assert.Equal("ACME SA;071;X9;300", Righe(Modello.rptcSE, 7, 9, 14, 15))
             Assert.Equal("Importazione terminata.", p.Messaggi(1))
+            Assert.Equal("False;0;True;1", SalvaDFFN(p, Modello))
         End Using
     End Sub
 
@@ -205,6 +216,7 @@ Public Class ImportazioniTests
             Assert.Equal("ACME SA;071;VIA CENTRALE 1;2;2000", Righe(Modello.rptcFN, 7, 9, 10, 13, 15))
             Assert.Equal("ACME SA;071;X9;300", Righe(Modello.rptcSE, 7, 9, 14, 15))
             Assert.Equal("Importazione terminata.", p.Messaggi(1))
+            Assert.Equal("False;0;True;1", SalvaDFFN(p, Modello))
         End Using
     End Sub
 
