@@ -70,7 +70,20 @@ Errori:
         cmdApriAzienda_Click(sender, e)
     End Sub
 
+    ''' <summary>
+    ''' The licence check frmImportaFile applies before it adds a company: with one already stored, a
+    ''' demo or single-company licence allows no other, and a message says so.
+    ''' </summary>
+    Private Function AltraAziendaConsentita() As Boolean
+        Dim rs As New ADODB.Recordset
+        rs.Open("SELECT CF FROM AB_AZIENDE", Base, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
+        AltraAziendaConsentita = rs.EOF OrElse (RegistrazioneSpesometro2016.Cls.VersioneDemo() = False AndAlso RegistrazioneSpesometro2016.Cls.VersioneMultiaziendale())
+        rs.Close()
+        If Not AltraAziendaConsentita Then MsgBox("La licenza consente una sola azienda.", MsgBoxStyle.Information, "Controllo:")
+    End Function
+
     Private Sub cmdNuovaAzienda_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdNuovaAzienda.Click
+        If Not AltraAziendaConsentita() Then Exit Sub
         CodAnaAzienda = ""
         AziendaAbaco = False
         AziendaGestionale = False
@@ -91,6 +104,7 @@ Errori:
     End Sub
 
     Private Sub cmdImportaAziende_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdImportaAziende.Click
+        If Not AltraAziendaConsentita() Then Exit Sub
         Using f As New frmImportAziendaJalvevio
             f.ShowDialog()
         End Using

@@ -58,22 +58,11 @@ Public Class LicenzaTests
             Spesometro2016.basModulo.Base.Execute("DELETE FROM AB_FRONTESPIZIO")
             Spesometro2016.basModulo.Base.Execute("DELETE FROM AB_AZIENDE WHERE CodiceAna='" & Seconda & "'")
 
-            Dim porta As Integer = PortaLibera()
-            Dim server As System.Net.HttpListener = Global.ServerLicenze.ServerLicenze.Avvia(porta)
-            Dim prima As String = GetSetting("Spesometro2016", "Costanti", Chiave, "")
-            SaveSetting("Spesometro2016", "Costanti", Chiave, "http://localhost:" & porta & "/ServizioAttivazioni.asmx")
             Dim Lista As Spesometro2016.frmInputAzienda = Spesometro2016.My.MyProject.Forms.frmInputAzienda
             Lista.Show()
-            Try
-                Importa(p, Lista, File)
-            Finally
-                server.Stop()
-                If prima = "" Then DeleteSetting("Spesometro2016", "Costanti", Chiave) Else SaveSetting("Spesometro2016", "Costanti", Chiave, prima)
-            End Try
-            Dim rs As ADODB.Recordset = Programma.Leggi("SELECT COUNT(*) AS N FROM AB_AZIENDE")
-            Assert.Equal(1, CInt(rs.Fields("N").Value))
-            rs.Close()
-            rs = Programma.Leggi("SELECT COUNT(*) AS N FROM AB_FRONTESPIZIO")
+            ConServerCheRifiuta(Sub() Importa(p, Lista, File))
+            Assert.Equal(1, Aziende())
+            Dim rs As ADODB.Recordset = Programma.Leggi("SELECT COUNT(*) AS N FROM AB_FRONTESPIZIO")
             Assert.Equal(0, CInt(rs.Fields("N").Value))
             rs.Close()
             ' The same file into an empty database needs no licence: the refusal above was the check's.
@@ -84,6 +73,51 @@ Public Class LicenzaTests
             rs.Close()
         End Using
     End Sub
+
+    ' The company list, with one company stored: "Nuova azienda" and "Importa aziende" say that the
+    ' licence allows one company, and open neither the company form nor the import.
+    <Fact>
+    Public Sub ListaAziende_NuovaEImportaAziende_RifiutateDallaLicenza()
+        Using p As New Programma
+            Spesometro2016.basModulo.CodAnaAzienda = ""
+            Spesometro2016.basModulo.SalvaAB_AZIENDE("RSSMRA80A01H501U", "01234567897", "620100", "", "", "", True, "ROSSI", "MARIO", "M", "", "", "", "", "", "", "", "", "", "", "", "", "", "", "", "", "", "", False, "", False, False)
+            Dim Lista As Spesometro2016.frmInputAzienda = Spesometro2016.My.MyProject.Forms.frmInputAzienda
+            Lista.Show()
+            Dim Importazione As Boolean = False
+            p.Quando(Of Spesometro2016.frmImportAziendaJalvevio)(Sub(f)
+                                                                     Importazione = True
+                                                                     f.Close()
+                                                                 End Sub)
+            ConServerCheRifiuta(Sub()
+                                    Lista.cmdNuovaAzienda.PerformClick()
+                                    Lista.cmdImportaAziende.PerformClick()
+                                End Sub)
+            Assert.Equal({"La licenza consente una sola azienda.", "La licenza consente una sola azienda."}, p.Messaggi)
+            Assert.True(Lista.Visible)
+            Assert.False(Importazione)
+            Assert.Equal(1, Aziende())
+        End Using
+    End Sub
+
+    ' Runs the action with the licence service setting pointed at the refusing stand-in.
+    Private Shared Sub ConServerCheRifiuta(ByVal Azione As Action)
+        Dim porta As Integer = PortaLibera()
+        Dim server As System.Net.HttpListener = Global.ServerLicenze.ServerLicenze.Avvia(porta)
+        Dim prima As String = GetSetting("Spesometro2016", "Costanti", Chiave, "")
+        SaveSetting("Spesometro2016", "Costanti", Chiave, "http://localhost:" & porta & "/ServizioAttivazioni.asmx")
+        Try
+            Azione()
+        Finally
+            server.Stop()
+            If prima = "" Then DeleteSetting("Spesometro2016", "Costanti", Chiave) Else SaveSetting("Spesometro2016", "Costanti", Chiave, prima)
+        End Try
+    End Sub
+
+    Private Shared Function Aziende() As Integer
+        Dim rs As ADODB.Recordset = Programma.Leggi("SELECT COUNT(*) AS N FROM AB_AZIENDE")
+        Aziende = CInt(rs.Fields("N").Value)
+        rs.Close()
+    End Function
 
     ' "Importa file telematico" on the company list, confirmed, with that file.
     Private Shared Sub Importa(ByVal p As Programma, ByVal Lista As Spesometro2016.frmInputAzienda, ByVal File As String)
