@@ -38,6 +38,15 @@ Namespace Janus.Windows.EditControls
         Public Property ToolTipText As String = ""
         Public Property TextHorizontalAlignment As TextAlignment
         Public Property VisualStyle As VisualStyle
+
+        ' Mono's Button draws no caption whose line is taller than the button less 4 pixels a side
+        ' (the designers' 21 pixels with the default font): the caption is then drawn here, centred.
+        Protected Overrides Sub OnPaint(ByVal e As PaintEventArgs)
+            MyBase.OnPaint(e)
+            If ClientSize.Height - 8 < TextRenderer.MeasureText(Text, Font).Height Then
+                TextRenderer.DrawText(e.Graphics, Text, Font, ClientRectangle, If(Enabled, ForeColor, SystemColors.GrayText), TextFormatFlags.HorizontalCenter Or TextFormatFlags.VerticalCenter)
+            End If
+        End Sub
     End Class
 
     Public Class UIRadioButton
