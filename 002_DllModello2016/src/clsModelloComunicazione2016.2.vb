@@ -57,23 +57,23 @@ Partial Public Class clsModelloComunicazione2016
         Documento.ShowTextAt(432, 96, Dato(6))
         Documento.ShowTextAt(543, 96, Dato(7))
 
-        ' If FormatNumber cannot convert an amount, the rest of this Try is skipped. Later amounts
-        ' in the block stay blank, earlier ones remain written, and the page is still saved.
+        ' If FormatNumber cannot convert an amount, only that amount stays blank. The other
+        ' amounts in the block are still written, and the page is still saved.
         Try
             ' FormatNumber with 0 prints each amount with no decimals.
-            Documento.ShowTextAt(136, 144, FormattaADestra(FormatNumber(Dato(8), 0), 30, ""))
-            Documento.ShowTextAt(296, 144, FormattaADestra(FormatNumber(Dato(9), 0), 30, ""))
-            Documento.ShowTextAt(450, 144, FormattaADestra(FormatNumber(Dato(10), 0), 30, ""))
+            ScriviImporto(Documento, 136, 144, Dato(8))
+            ScriviImporto(Documento, 296, 144, Dato(9))
+            ScriviImporto(Documento, 450, 144, Dato(10))
             ' --
-            Documento.ShowTextAt(136, 180, FormattaADestra(FormatNumber(Dato(11), 0), 30, ""))
-            Documento.ShowTextAt(450, 180, FormattaADestra(FormatNumber(Dato(12), 0), 30, ""))
+            ScriviImporto(Documento, 136, 180, Dato(11))
+            ScriviImporto(Documento, 450, 180, Dato(12))
 
-            Documento.ShowTextAt(136, 230, FormattaADestra(FormatNumber(Dato(13), 0), 30, ""))
-            Documento.ShowTextAt(296, 230, FormattaADestra(FormatNumber(Dato(14), 0), 30, ""))
-            Documento.ShowTextAt(450, 230, FormattaADestra(FormatNumber(Dato(15), 0), 30, ""))
+            ScriviImporto(Documento, 136, 230, Dato(13))
+            ScriviImporto(Documento, 296, 230, Dato(14))
+            ScriviImporto(Documento, 450, 230, Dato(15))
             ' --
-            Documento.ShowTextAt(136, 266, FormattaADestra(FormatNumber(Dato(16), 0), 30, ""))
-            Documento.ShowTextAt(450, 266, FormattaADestra(FormatNumber(Dato(17), 0), 30, ""))
+            ScriviImporto(Documento, 136, 266, Dato(16))
+            ScriviImporto(Documento, 450, 266, Dato(17))
 
         Catch ex As Exception
 
@@ -179,6 +179,14 @@ Partial Public Class clsModelloComunicazione2016
 
         End Try
 
+    End Sub
+
+    Private Sub ScriviImporto(ByVal Documento As PDFCreatorPilotLib.PDFDocument4, ByVal X As Integer, ByVal Y As Integer, ByVal Valore As String)
+        Try
+            Documento.ShowTextAt(X, Y, FormattaADestra(FormatNumber(Valore, 0), 30, ""))
+        Catch ex As Exception
+
+        End Try
     End Sub
 
 
