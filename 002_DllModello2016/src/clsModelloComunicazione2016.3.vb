@@ -61,11 +61,15 @@ Partial Public Class clsModelloComunicazione2016
         d.ShowTextAt(482, 98, Dato(12))
         d.ShowTextAt(506, 98, Dato(13))
         d.ShowTextAt(142, 120, Dato(14))
-        ' FormatNumber throws on text that is not numeric, such as an empty string. If the first
-        ' amount fails, the second amount of the same row is skipped as well, and the page is
-        ' still saved.
+        ' FormatNumber throws on text that is not numeric, such as an empty string. Each amount
+        ' is tried on its own, so a failing first amount does not skip the second, and the page
+        ' is still saved.
         Try
             d.ShowTextAt(321, 120, FormattaADestra(FormatNumber(Dato(15), 0), 30, ""))
+        Catch ex As Exception
+
+        End Try
+        Try
             d.ShowTextAt(452, 120, FormattaADestra(FormatNumber(Dato(16), 0), 30, ""))
         Catch ex As Exception
 
@@ -99,6 +103,10 @@ Partial Public Class clsModelloComunicazione2016
         d.ShowTextAt(142, 204, Dato(29))
         Try
             d.ShowTextAt(321, 204, FormattaADestra(FormatNumber(Dato(30), 0), 30, ""))
+        Catch ex As Exception
+
+        End Try
+        Try
             d.ShowTextAt(452, 204, FormattaADestra(FormatNumber(Dato(31), 0), 30, ""))
         Catch ex As Exception
 
@@ -132,6 +140,10 @@ Partial Public Class clsModelloComunicazione2016
         d.ShowTextAt(142, 286, Dato(44))
         Try
             d.ShowTextAt(321, 286, FormattaADestra(FormatNumber(Dato(45), 0), 30, ""))
+        Catch ex As Exception
+
+        End Try
+        Try
             d.ShowTextAt(452, 286, FormattaADestra(FormatNumber(Dato(46), 0), 30, ""))
         Catch ex As Exception
 
@@ -165,6 +177,10 @@ Partial Public Class clsModelloComunicazione2016
         d.ShowTextAt(142, 372, Dato(59))
         Try
             d.ShowTextAt(321, 372, FormattaADestra(FormatNumber(Dato(60), 0), 30, ""))
+        Catch ex As Exception
+
+        End Try
+        Try
             d.ShowTextAt(452, 372, FormattaADestra(FormatNumber(Dato(61), 0), 30, ""))
         Catch ex As Exception
 
@@ -197,6 +213,10 @@ Partial Public Class clsModelloComunicazione2016
         d.ShowTextAt(142, 457, Dato(74))
         Try
             d.ShowTextAt(321, 457, FormattaADestra(FormatNumber(Dato(75), 0), 30, ""))
+        Catch ex As Exception
+
+        End Try
+        Try
             d.ShowTextAt(452, 457, FormattaADestra(FormatNumber(Dato(76), 0), 30, ""))
         Catch ex As Exception
 
@@ -229,6 +249,10 @@ Partial Public Class clsModelloComunicazione2016
         d.ShowTextAt(142, 540, Dato(89))
         Try
             d.ShowTextAt(321, 540, FormattaADestra(FormatNumber(Dato(90), 0), 30, ""))
+        Catch ex As Exception
+
+        End Try
+        Try
             d.ShowTextAt(452, 540, FormattaADestra(FormatNumber(Dato(91), 0), 30, ""))
         Catch ex As Exception
 
