@@ -51,9 +51,13 @@ Partial Public Class clsModelloComunicazione2016
         d2.ShowTextAt(220, 108, Dato(11))
         d2.ShowTextAt(280, 108, Dato(12))
         Try
-            ' FormatNumber throws on text that is not numeric. The Catch then skips both amounts
-            ' of this row, because they share one Try.
+            ' FormatNumber throws on text that is not numeric. Each amount has its own Try, so
+            ' the Catch skips only the amount that failed.
             d2.ShowTextAt(328, 108, FormattaADestra(FormatNumber(Dato(13), 0), 30, ""))
+        Catch ex As Exception
+
+        End Try
+        Try
             d2.ShowTextAt(450, 108, FormattaADestra(FormatNumber(Dato(14), 0), 30, ""))
         Catch ex As Exception
 
@@ -81,6 +85,10 @@ Partial Public Class clsModelloComunicazione2016
         d2.ShowTextAt(280, 180, Dato(25))
         Try
             d2.ShowTextAt(328, 180, FormattaADestra(FormatNumber(Dato(26), 0), 30, ""))
+        Catch ex As Exception
+
+        End Try
+        Try
             d2.ShowTextAt(450, 180, FormattaADestra(FormatNumber(Dato(27), 0), 30, ""))
         Catch ex As Exception
 
@@ -107,6 +115,10 @@ Partial Public Class clsModelloComunicazione2016
         d2.ShowTextAt(280, 252, Dato(38))
         Try
             d2.ShowTextAt(328, 252, FormattaADestra(FormatNumber(Dato(39), 0), 30, ""))
+        Catch ex As Exception
+
+        End Try
+        Try
             d2.ShowTextAt(450, 252, FormattaADestra(FormatNumber(Dato(40), 0), 30, ""))
         Catch ex As Exception
 
@@ -133,6 +145,10 @@ Partial Public Class clsModelloComunicazione2016
         d2.ShowTextAt(280, 322, Dato(51))
         Try
             d2.ShowTextAt(328, 322, FormattaADestra(FormatNumber(Dato(52), 0), 30, ""))
+        Catch ex As Exception
+
+        End Try
+        Try
             d2.ShowTextAt(450, 322, FormattaADestra(FormatNumber(Dato(53), 0), 30, ""))
         Catch ex As Exception
 
@@ -159,6 +175,10 @@ Partial Public Class clsModelloComunicazione2016
         d2.ShowTextAt(280, 394, Dato(64))
         Try
             d2.ShowTextAt(328, 394, FormattaADestra(FormatNumber(Dato(65), 0), 30, ""))
+        Catch ex As Exception
+
+        End Try
+        Try
             d2.ShowTextAt(450, 394, FormattaADestra(FormatNumber(Dato(66), 0), 30, ""))
         Catch ex As Exception
 
@@ -185,6 +205,10 @@ Partial Public Class clsModelloComunicazione2016
         d2.ShowTextAt(280, 468, Dato(77))
         Try
             d2.ShowTextAt(328, 468, FormattaADestra(FormatNumber(Dato(78), 0), 30, ""))
+        Catch ex As Exception
+
+        End Try
+        Try
             d2.ShowTextAt(450, 468, FormattaADestra(FormatNumber(Dato(79), 0), 30, ""))
         Catch ex As Exception
 
