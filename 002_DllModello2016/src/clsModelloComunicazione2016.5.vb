@@ -99,9 +99,12 @@ Partial Public Class clsModelloComunicazione2016
         Try
             ' FormatNumber with 0 decimals rounds the amount before FormattaADestra gets it with
             ' width 30. A non-numeric value, such as an empty string, throws and is swallowed
-            ' here. Because both amounts share one Try, a failure on the first amount also leaves
+            ' here. Each amount has its own Try, so a failure on the first amount does not leave
             ' the second blank.
             pdfDocument.ShowTextAt(134, 120, basModulo.FormattaADestra(FormatNumber(Dato(11), 0), 30, ""))
+        Catch ex As Exception
+        End Try
+        Try
             pdfDocument.ShowTextAt(266, 120, basModulo.FormattaADestra(FormatNumber(Dato(12), 0), 30, ""))
         Catch ex As Exception
         End Try
