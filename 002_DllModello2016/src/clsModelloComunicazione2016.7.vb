@@ -330,9 +330,13 @@ Partial Public Class clsModelloComunicazione2016
 
         Try
 
-            ' Both amounts share one Try. If Dato(22) is not numeric, Dato(23) is skipped too,
-            ' even when it is valid.
+            ' Each amount has its own Try. If Dato(22) is not numeric, only its own cell stays
+            ' blank and Dato(23) is still written.
             pdfDocument.ShowTextAt(144, 228, FormattaADestra(FormatNumber(Dato(22), 0), 30, ""))
+        Catch errore88 As Exception
+
+        End Try
+        Try
             pdfDocument.ShowTextAt(262, 228, FormattaADestra(FormatNumber(Dato(23), 0), 30, ""))
         Catch errore88 As Exception
 
@@ -361,9 +365,13 @@ Partial Public Class clsModelloComunicazione2016
 
         Try
 
-            ' This uses the same shared Try as the first block, so a non-numeric Dato(44) also
-            ' leaves Dato(45) blank.
+            ' As in the first block, each amount has its own Try, so a non-numeric Dato(44)
+            ' leaves only its own cell blank.
             pdfDocument.ShowTextAt(144, 420, FormattaADestra(FormatNumber(Dato(44), 0), 30, ""))
+        Catch errore88 As Exception
+
+        End Try
+        Try
             pdfDocument.ShowTextAt(262, 420, FormattaADestra(FormatNumber(Dato(45), 0), 30, ""))
         Catch errore88 As Exception
 
@@ -392,9 +400,13 @@ Partial Public Class clsModelloComunicazione2016
 
         Try
 
-            ' This uses the same shared Try again, so a non-numeric Dato(66) also leaves Dato(67)
-            ' blank.
+            ' Again each amount has its own Try, so a non-numeric Dato(66) leaves only its own
+            ' cell blank.
             pdfDocument.ShowTextAt(144, 612, FormattaADestra(FormatNumber(Dato(66), 0), 30, ""))
+        Catch errore88 As Exception
+
+        End Try
+        Try
             pdfDocument.ShowTextAt(262, 612, FormattaADestra(FormatNumber(Dato(67), 0), 30, ""))
         Catch errore88 As Exception
 
