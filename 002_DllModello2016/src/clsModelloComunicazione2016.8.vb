@@ -46,10 +46,13 @@ Partial Public Class clsModelloComunicazione2016
         A.ShowTextAt(345, 218, Dato(20))
         A.ShowTextAt(420, 218, Dato(21))
         ' FormatNumber with 0 decimals throws on a non-numeric value such as an empty string. The
-        ' catch then leaves the amount blank, and if the first amount fails, the second in the row
-        ' is skipped too.
+        ' catch then leaves that amount blank; in this row each amount has its own Try, so one
+        ' failing does not skip the other.
         Try
             A.ShowTextAt(144, 240, FormattaADestra(FormatNumber(Dato(22), 0), 30, ""))
+        Catch ex As Exception
+        End Try
+        Try
             A.ShowTextAt(282, 240, FormattaADestra(FormatNumber(Dato(23), 0), 30, ""))
         Catch ex As Exception
         End Try
@@ -160,6 +163,9 @@ Partial Public Class clsModelloComunicazione2016
         A.ShowTextAt(418, 192, Dato(18))
         Try
             A.ShowTextAt(144, 216, FormattaADestra(FormatNumber(Dato(19), 0), 30, ""))
+        Catch ex As Exception
+        End Try
+        Try
             A.ShowTextAt(277, 216, FormattaADestra(FormatNumber(Dato(20), 0), 30, ""))
         Catch ex As Exception
         End Try
