@@ -251,25 +251,64 @@ Partial Public Class clsModelloComunicazione2016
             .ShowTextAt(458, 193, Dato(16))
             .ShowTextAt(538, 193, Dato(17))
 
-            ' One Try covers every amount. The first value that fails to format leaves it and all
-            ' later amounts in this block blank, and the page is still saved.
+            ' Each amount has its own Try. A value that fails to format leaves only its cell
+            ' blank and the remaining amounts are still written.
             Try
                 .ShowTextAt(138, 240, FormattaADestra(FormatNumber(Dato(18), 0), 30, ""))
+            Catch ex As Exception
+
+            End Try
+            Try
                 .ShowTextAt(448, 240, FormattaADestra(FormatNumber(Dato(19), 0), 30, ""))
+            Catch ex As Exception
 
+            End Try
+
+            Try
                 .ShowTextAt(138, 289, FormattaADestra(FormatNumber(Dato(20), 0), 30, ""))
+            Catch ex As Exception
+
+            End Try
+            Try
                 .ShowTextAt(448, 289, FormattaADestra(FormatNumber(Dato(21), 0), 30, ""))
+            Catch ex As Exception
 
+            End Try
+
+            Try
                 .ShowTextAt(138, 324, FormattaADestra(FormatNumber(Dato(22), 0), 30, ""))
+            Catch ex As Exception
+
+            End Try
+            Try
                 .ShowTextAt(448, 324, FormattaADestra(FormatNumber(Dato(23), 0), 30, ""))
+            Catch ex As Exception
 
+            End Try
+
+            Try
                 .ShowTextAt(138, 374, FormattaADestra(FormatNumber(Dato(24), 0), 30, ""))
+            Catch ex As Exception
+
+            End Try
+            Try
                 .ShowTextAt(448, 374, FormattaADestra(FormatNumber(Dato(25), 0), 30, ""))
+            Catch ex As Exception
 
+            End Try
+
+            Try
                 .ShowTextAt(138, 410, FormattaADestra(FormatNumber(Dato(26), 0), 30, ""))
-                .ShowTextAt(138, 444, FormattaADestra(FormatNumber(Dato(27), 0), 30, ""))
-                .ShowTextAt(448, 444, FormattaADestra(FormatNumber(Dato(28), 0), 30, ""))
+            Catch ex As Exception
 
+            End Try
+            Try
+                .ShowTextAt(138, 444, FormattaADestra(FormatNumber(Dato(27), 0), 30, ""))
+            Catch ex As Exception
+
+            End Try
+            Try
+                .ShowTextAt(448, 444, FormattaADestra(FormatNumber(Dato(28), 0), 30, ""))
             Catch ex As Exception
 
             End Try
