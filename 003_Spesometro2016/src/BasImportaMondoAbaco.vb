@@ -869,6 +869,7 @@ Partial Module basImportaZallaFen
                             Application.DoEvents()
 
                         End If
+                        rstANA.Close()
 
                     End If
 
@@ -1060,6 +1061,7 @@ Partial Module basImportaZallaFen
                             Application.DoEvents()
 
                         End If
+                        rstANA.Close()
                     End If
 
                 End If
@@ -1118,6 +1120,14 @@ errImportaDettagliato:
             ' Continues with the statement after the one that raised the error, which may be
             ' inside a loop for the current document.
             Resume Next
+        Else
+            InsRigoDaImportazione = False
+            frmModello.stbPanelLeftTempo.Visible = False
+            frmModello.pgbTempo.Visible = False
+            frmModello.Enabled = True
+            frmModello.UseWaitCursor = False
+            frmModello.Cursor = Cursors.Default
+            If BaseMondoJalvevioFatturazione.State = ObjectStateEnum.adStateOpen Then BaseMondoJalvevioFatturazione.Close()
         End If
     End Sub
 
