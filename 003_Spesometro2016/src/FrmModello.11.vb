@@ -123,7 +123,7 @@ Partial Public Class frmModello
                         CreaLog("SA record " & Trim(xSA + 1) & " - Campo 'Codice Fiscale' obbligatorio.")
                     End If
 
-                    If CheckCodFiscale(rowaySA.Item("CF")) = False Then
+                    If Trim(rowaySA.Item("CF")) <> "" AndAlso CheckCodFiscale(rowaySA.Item("CF")) = False Then
                         CreaLog("SA record " & xSA + 1 & " - Campo 'Codice Fiscale' formalmente errato.")
                     End If
 
@@ -879,12 +879,12 @@ Partial Public Class frmModello
                     End If
 
                     If Trim(rowaySE.Item("COGNOME") + rowaySE.Item("NOME") + rowaySE.Item("DATA_NASCITA") + rowaySE.Item("COMUNE_NASCITA") + rowaySE.Item("PROVINCIA_NASCITA") + rowaySE.Item("STATO_ESTERO_DOMICILIO")) <> "" _
-                        And Trim(rowaySE.Item("DENOMINAZIONE") + rowaySE.Item("CITTA_SEDE_LEGALE") + rowaySE.Item("STATO_ESTERO_SEDE_LEGALE")) <> "" Then
+                        And Trim(rowaySE.Item("DENOMINAZIONE") + rowaySE.Item("CITTA_SEDE_LEGALE") + rowaySE.Item("INDIRIZZO_SEDE_LEGALE") + rowaySE.Item("STATO_ESTERO_SEDE_LEGALE")) <> "" Then
                         CreaLog("SE record " & Trim(xSE + 1) & " - Indicare o solo i dati della persona fisica o solo i dati della persona giuridica (i campi sono alternativi).")
                     End If
 
                     If Trim(rowaySE.Item("COGNOME") + rowaySE.Item("NOME") + rowaySE.Item("DATA_NASCITA") + rowaySE.Item("COMUNE_NASCITA") + rowaySE.Item("PROVINCIA_NASCITA") + rowaySE.Item("STATO_ESTERO_DOMICILIO")) = "" _
-                        And Trim(rowaySE.Item("DENOMINAZIONE") + rowaySE.Item("CITTA_SEDE_LEGALE") + rowaySE.Item("STATO_ESTERO_SEDE_LEGALE")) = "" Then
+                        And Trim(rowaySE.Item("DENOMINAZIONE") + rowaySE.Item("CITTA_SEDE_LEGALE") + rowaySE.Item("INDIRIZZO_SEDE_LEGALE") + rowaySE.Item("STATO_ESTERO_SEDE_LEGALE")) = "" Then
 
                         '*** No indicazione dati
                         CreaLog("SE record " & Trim(xSE + 1) & " - Indicare i dati della persona fisica o i dati della persona giuridica (i campi sono alternativi).")
@@ -972,6 +972,11 @@ Errorhandler:
         ' of the check goes on.
         If GestioneERRORE(Err.Number, Err.Description, Me.Text & " ControlloFormule", False) <> "N" Then
             Resume Next
+        Else
+            stbPanelLeftTempo.Visible = False
+            pgbTempo.Visible = False
+            Me.Cursor = Cursors.Default
+            Me.Enabled = True
         End If
     End Sub
 
