@@ -91,6 +91,7 @@ errExit:
         Ris = GetSetting("Spesometro2016", "Costanti", "Conversione2015", "No")
         If Ris = "No" Then
             rs.Open("SELECT * FROM AB_AZIENDE", Base, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic)
+            Try
             ' Copying only into an empty AB_AZIENDE stops companies being duplicated. The
             ' customer/supplier copy falls under the same check.
             If rs.EOF Then
@@ -174,6 +175,12 @@ errExit:
                 End If
             End If
             rs.Close()
+            Finally
+                If RsSpeso15TEMP.State <> ADODB.ObjectStateEnum.adStateClosed Then RsSpeso15TEMP.Close()
+                If RsSpeso15.State <> ADODB.ObjectStateEnum.adStateClosed Then RsSpeso15.Close()
+                If DataBaseDiSpeso15.State <> ADODB.ObjectStateEnum.adStateClosed Then DataBaseDiSpeso15.Close()
+                If rs.State <> ADODB.ObjectStateEnum.adStateClosed Then rs.Close()
+            End Try
             SaveSetting("Spesometro2016", "Costanti", "Conversione2015", "Si")
         End If
     End Sub
@@ -212,6 +219,7 @@ errExit:
         Dim RittornoFunzione As Boolean = True
         Try
             Rec.Open("SELECT TOP 1 * FROM " & NOME & "", Base, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
+            Rec.Close()
         Catch ex As Exception
             RittornoFunzione = False
         End Try
