@@ -10,7 +10,7 @@ Module basGestioneErrore
             ' For this error number the user is told the data server is offline. "N" is returned
             ' without calling the reporting component.
             If Numero = -2147467259 Then
-                MsgBox("Attenzione il server dati non è più in linea. Il programma verrà chiuso. (" & Dadove & " " & Descrizione & ").", MsgBoxStyle.Exclamation + MsgBoxStyle.ApplicationModal + MsgBoxStyle.OkOnly, "Errore di rete o disco")
+                If Not SenzaMessaggio Then MsgBox("Attenzione il server dati non è più in linea. Il programma verrà chiuso. (" & Dadove & " " & Descrizione & ").", MsgBoxStyle.Exclamation + MsgBoxStyle.ApplicationModal + MsgBoxStyle.OkOnly, "Errore di rete o disco")
                 Resp = "N"
             Else
                 Dim Gestore As New ZallaFenGestioneErrore.clsZallaFenGestioneErrore()
@@ -26,7 +26,7 @@ Module basGestioneErrore
             End If
         Catch ex As Exception
             ' If reporting itself fails, "N" is still returned.
-            MsgBox("Errore imprevisto.", MsgBoxStyle.Critical, "Controllo:")
+            If Not SenzaMessaggio Then MsgBox("Errore imprevisto.", MsgBoxStyle.Critical, "Controllo:")
         End Try
 
         Return Resp
