@@ -42,7 +42,8 @@ Partial Module basImportaZallaFen
         DataDal = 2015
         Dim Skip As Boolean = False
 
-        ' Held True for the whole import and set back to False once all four passes are done.
+        ' Held True for the whole import and set back to False once all four passes are done or
+        ' the import is stopped.
         InsRigoDaImportazione = True
 
         frmModello.Enabled = False
@@ -557,8 +558,8 @@ AggiungiProgressAgg:
                         ' EmRicevDiff and NDDiff are never added to, so Dato(7), Dato(8), Dato(15)
                         ' and Dato(16) are always 0. Dato(10) to Dato(13) carry received invoices
                         ' and notes.
-                        Dato(4) = VBL(TogliSpazi(EmRicevSempl), 4)
-                        Dato(5) = VBL(TogliSpazi(NDSempl), 4)
+                        Dato(4) = VBL(TogliSpazi(NDSempl), 4)
+                        Dato(5) = VBL(TogliSpazi(EmRicevSempl), 4)
                         Dato(6) = ""
                         Dato(7) = VBL(TogliSpazi(ImportoTot), 9)
                         Dato(8) = VBL(TogliSpazi(ImportoOmagg), 9)
@@ -622,11 +623,11 @@ AggiungiProgressiveB:
             frmModello.pgbTempo.Value = frmModello.pgbTempo.Minimum
         End If
 
-        If Len(adotestate.Fields("PARTITAIVA").Value) = 0 And _
-                        Len(adotestate.Fields("CODICEFISCALE").Value) = 0 Then
-            GoTo ProssimoCliente
-        End If
         Do While Not adotestate.EOF
+            If Len(adotestate.Fields("PARTITAIVA").Value) = 0 And _
+                Len(adotestate.Fields("CODICEFISCALE").Value) = 0 Then
+                GoTo ProssimoCliente
+            End If
             Skip = False
             ' Only foreign customers are handled here. Domestic ones fall through to
             ' AggiungiProgressive and still advance the bar.
@@ -937,7 +938,7 @@ AggiungiProgressiveB:
 ' Reached by every customer that had an identifier, whether or not a row was added.
 AggiungiProgressive:
             frmModello.pgbTempo.Value = frmModello.pgbTempo.Value + 1
-' Reached only by the identifier check before the loop, and skips the progress step.
+' Reached only by the identifier check at the top of the loop, and skips the progress step.
 ProssimoCliente:
             adotestate.MoveNext()
 
@@ -1185,7 +1186,8 @@ ProssimoFornitore:
 
         frmModello.stbPanelLeftTempo.Visible = False
         frmModello.pgbTempo.Visible = False
-        ' The form is re-enabled and the cursor restored only after both grids are complete.
+        ' On normal completion, the form is re-enabled and the cursor restored after both grids
+        ' are complete.
         frmModello.Enabled = True
         frmModello.UseWaitCursor = False
         frmModello.Cursor = Cursors.Default
@@ -1213,6 +1215,16 @@ errImportaAggregati:
         ' "N" ends the procedure here.
         If GestioneERRORE(Err.Number, Err.Description, "Importazione dati dettaglio Abaco", False) <> "N" Then
             Resume Next
+        End If
+
+        InsRigoDaImportazione = False
+        frmModello.stbPanelLeftTempo.Visible = False
+        frmModello.pgbTempo.Visible = False
+        frmModello.Enabled = True
+        frmModello.UseWaitCursor = False
+        frmModello.Cursor = Cursors.Default
+        If BaseMondoJalvevioFatturazione.State <> ObjectStateEnum.adStateClosed Then
+            BaseMondoJalvevioFatturazione.Close()
         End If
 
     End Sub
