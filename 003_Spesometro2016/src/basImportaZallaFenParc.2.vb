@@ -128,8 +128,10 @@ Partial Module basImportaZallaFenParc
                         codiceDaConsiderare = False
 
 
-                        If CodiceIVADaconsiderare(rs_fatt("CodIVA1").Value) = True Then
-                            codiceDaConsiderare = True
+                        If Not IsDBNull(rs_fatt("CodIVA1").Value) Then
+                            If CodiceIVADaconsiderare(rs_fatt("CodIVA1").Value) = True Then
+                                codiceDaConsiderare = True
+                            End If
                         End If
 
                         If codiceDaConsiderare Then
@@ -328,7 +330,7 @@ Partial Module basImportaZallaFenParc
 
                     ' A counterpart gets a row only if at least one slot qualified in either
                     ' cycle. Documents whose slots are all rejected leave no trace.
-                    If rigo_con_operazione Then
+                    If rigo_con_operazione AndAlso CercaCFPIVAInItem(rptcFA, 1, Dato(1), 2, Dato(2)) Is Nothing Then
 
                         ' FA column layout: 4–5 are document counts, 7–8 sales other than type
                         ' '2', 10–11 purchases 'A', 12–13 purchases 'N', and 15–16 sales of type
@@ -1129,6 +1131,16 @@ gestisci_errore:
         ' failed. With "N" the sub ends here.
         If GestioneERRORE(Err.Number, Err.Description, "Importazione dati aggregati ZallaFen Parc", False) <> "N" Then
             Resume Next
+        Else
+            If rs_fatt IsNot Nothing AndAlso rs_fatt.State = ADODB.ObjectStateEnum.adStateOpen Then rs_fatt.Close()
+            If rs_ana IsNot Nothing AndAlso rs_ana.State = ADODB.ObjectStateEnum.adStateOpen Then rs_ana.Close()
+            If basModulo.BaseMondoJalvevioParcellazione.State = ADODB.ObjectStateEnum.adStateOpen Then basModulo.BaseMondoJalvevioParcellazione.Close()
+            basModulo.InsRigoDaImportazione = False
+            frmModello.stbPanelLeftTempo.Visible = False
+            frmModello.pgbTempo.Visible = False
+            frmModello.Enabled = True
+            frmModello.UseWaitCursor = False
+            frmModello.Cursor = Cursors.Default
         End If
     End Sub
 
