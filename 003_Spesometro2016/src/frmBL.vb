@@ -235,7 +235,7 @@ Public Class frmBL
                     ' Without 2.4, every passive amount (6.x, 7.1, 8.x) must add up to zero.
                     If txtP_IMPONIBILE.Value + txtP_IMPORTO_NO_IVA.Value + txtP_IMPOSTA.Value + txtP_NC_IMPONIBILE.Value + txtP_NC_IMPOSTA.Value <> 0 Then
                         MsgBox("Non è possibile indicare un importo nelle operazioni passive se non è un acquisto di servizi da non residenti.", MsgBoxStyle.Exclamation, "Controllo")
-                        optOP_NO_RESIDENTI.Focus()
+                        optACQ_SERVIZI_NO_RESIDENTI.Focus()
                         ControllaDati = False
                         Exit Function
                     End If
@@ -244,7 +244,7 @@ Public Class frmBL
                     ' With 2.4, only 6.1 and 6.2 may be filled.
                     If txtP_IMPORTO_NO_IVA.Value + txtP_NC_IMPONIBILE.Value + txtP_NC_IMPOSTA.Value <> 0 Then
                         MsgBox("Non è possibile indicare un importo nelle sezioni 7.1, 8.1 e 8.2 per acquisti di servizi da non residenti.", MsgBoxStyle.Exclamation, "Controllo")
-                        optOP_NO_RESIDENTI.Focus()
+                        optACQ_SERVIZI_NO_RESIDENTI.Focus()
                         ControllaDati = False
                         Exit Function
                     End If
