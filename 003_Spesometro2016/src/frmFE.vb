@@ -171,6 +171,8 @@ Public Class frmFE
 Errore:
         If GestioneERRORE(Err.Number, Err.Description, Me.Text & " ControllaDati", False) <> "N" Then
             Resume Next
+        Else
+            ControllaDati = False
         End If
 
     End Function
