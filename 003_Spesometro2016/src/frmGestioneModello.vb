@@ -173,7 +173,6 @@ Public Class frmGestioneModello
 
                 End If
 
-            End If
 
             If IsDBNull(rs.Fields("DDCodiceFiscale").Value) = False Then
                 txtDDCodiceFiscale.Text = rs.Fields("DDCodiceFiscale").Value
@@ -230,6 +229,7 @@ Public Class frmGestioneModello
 
             If IsDBNull(rs.Fields("INTERMEDIARIORS").Value) = False Then
                 txtINTERMEDIARIORS.Text = rs.Fields("INTERMEDIARIORS").Value
+            End If
             End If
 
             rs.Close()
