@@ -245,6 +245,10 @@ Public Class frmImportAziendaJalvevio
 ' one bad company does not stop the rest; "N" ends the import.
 Errori:
         If GestioneERRORE(Err.Number, Err.Description, Me.Text & " Importa", False) <> "N" Then Resume Next
+        If rsTmp IsNot Nothing AndAlso rsTmp.State <> ADODB.ObjectStateEnum.adStateClosed Then rsTmp.Close()
+        If BaseJalvevio IsNot Nothing AndAlso BaseJalvevio.State <> ADODB.ObjectStateEnum.adStateClosed Then BaseJalvevio.Close()
+        If BaseMondoJalvevioFatturazione IsNot Nothing AndAlso BaseMondoJalvevioFatturazione.State <> ADODB.ObjectStateEnum.adStateClosed Then BaseMondoJalvevioFatturazione.Close()
+        If BaseMondoJalvevioParcellazione IsNot Nothing AndAlso BaseMondoJalvevioParcellazione.State <> ADODB.ObjectStateEnum.adStateClosed Then BaseMondoJalvevioParcellazione.Close()
     End Sub
     ''' <summary>
     ''' The form closes after the import even if some companies raised errors along the way.
