@@ -59,6 +59,7 @@ Public Class frmImportaCSV
 
         Me.Enabled = False
         Me.UseWaitCursor = True
+        Try
 
         ' Any existing file at the chosen path is deleted first, and the StreamWriter below is
         ' also opened with append set to False.
@@ -499,6 +500,13 @@ Public Class frmImportaCSV
         End If
 
 
+        Catch ex As Exception
+            Me.Enabled = True
+            Me.UseWaitCursor = False
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "Crea file")
+            Exit Sub
+        End Try
+
         ' Reached after the Using block has closed the file.
         MsgBox("Creazione file ultimata.", MsgBoxStyle.Information, "Crea file")
 
@@ -600,6 +608,8 @@ Public Class frmImportaCSV
             MsgBox("Nel file sono presenti " & rptcNumColumnCSV & " colonne invece che le " & rptcNumColumnOK & " richieste. File non conforme.", MsgBoxStyle.Information, "Controllo")
             Me.UseWaitCursor = False
             Me.Enabled = True
+            Me.Cursor = Cursors.Default
+            UiStatusBar1.Panels(0).Text = ""
             Exit Sub
         End If
 
@@ -1049,6 +1059,7 @@ Public Class frmImportaCSV
             End If
 
             rptcIndex = rptcIndex + 1
+            UiStatusBar1.Panels(1).ProgressBarValue = rptcIndex
 
             UiStatusBar1.Panels(0).Text = "Importazioni dati modello... Attendere. " & rptcIndex & " righe importate."
             ' Lets the status text repaint after each row. Queued input is processed here too, and
@@ -1094,6 +1105,13 @@ L0:
         ' rows are still processed.
         If GestioneERRORE(Err.Number, Err.Description, Me.Text & " cmdImporta_Click", False) <> "N" Then
             Resume Next
+        Else
+            InsRigoDaImportazione = False
+            Me.Enabled = True
+            Me.UseWaitCursor = False
+            Me.Cursor = Cursors.Default
+            UiStatusBar1.Panels(1).Visible = False
+            UiStatusBar1.Panels(0).Text = ""
         End If
     End Sub
     Private Function TogliSpazi(ByVal tsCampo As String, Optional ByVal NU As Boolean = False) As String
