@@ -330,6 +330,7 @@ Errore:
 
         On Error GoTo Errore
 
+        Dim fs As FileStream = Nothing
         Dim Percorso As SaveFileDialog
         Percorso = New SaveFileDialog
         Percorso.FileName = NomeQuadro & ""
@@ -340,7 +341,7 @@ Errore:
             GridEXExporterQuadro.SheetName = NomeQuadro
             ' FileMode.Create overwrites any existing file with the chosen name. Cancelling the
             ' dialog writes nothing.
-            Dim fs As FileStream = New FileStream(Percorso.FileName, FileMode.Create)
+            fs = New FileStream(Percorso.FileName, FileMode.Create)
             GridEXExporterQuadro.Export(fs)
             fs.Close()
             fs.Dispose()
@@ -350,6 +351,7 @@ Errore:
         Exit Sub
 Errore:
         If GestioneERRORE(Err.Number, Err.Description, Me.Text & " EsportaCSVJanus", False) = "N" Then Resume Next
+        If fs IsNot Nothing Then fs.Close()
     End Sub
 
     ''' <summary>
