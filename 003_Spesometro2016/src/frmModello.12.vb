@@ -54,7 +54,7 @@ Partial Public Class frmModello
                         optPeriodo2.Checked = False
                         optPeriodo1.Checked = True
                         ' The next month is the saved month plus one, e.g. "03" gives "04".
-                        udMese.Text = Format(CInt(rs.Fields("MESE").Value) + 1, "00")
+                        udMese.Text = Format(CInt(rs.Fields("MESE").Value) Mod 12 + 1, "00")
                         udTrimestre.Text = "04"
                     End If
                 End If
@@ -64,7 +64,7 @@ Partial Public Class frmModello
                 ' A non-numeric MESE still selects monthly mode but keeps the current month and
                 ' quarter.
                 If IsNumeric(rs.Fields("MESE").Value) = True Then
-                    udMese.Text = Format(CInt(rs.Fields("MESE").Value) + 1, "00")
+                    udMese.Text = Format(CInt(rs.Fields("MESE").Value) Mod 12 + 1, "00")
                     udTrimestre.Text = "04"
                 End If
             End If
@@ -76,7 +76,7 @@ Partial Public Class frmModello
                 ' Month(Now) - 1 runs 0 to 11, e.g. April gives 3, which proposes quarter 1.
                 Select Case Month(Now) - 1
                     Case 0, 1, 2
-                        udTrimestre.Text = "3"
+                        udTrimestre.Text = "4"
                     Case 3, 4, 5
                         udTrimestre.Text = "1"
                     Case 6, 7, 8
