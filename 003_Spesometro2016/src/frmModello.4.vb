@@ -84,6 +84,7 @@ errori:
         ' Any answer other than "N" resumes at the next statement. "N" leaves the load at this
         ' point.
         If GestioneERRORE(Err.Number, Err.Description, Me.Text & " frmModello_Load", False) <> "N" Then Resume Next
+        If rsAz IsNot Nothing AndAlso rsAz.State = ObjectStateEnum.adStateOpen Then rsAz.Close()
     End Sub
 
 End Class
