@@ -175,6 +175,7 @@ Partial Public Class frmModello
             Case "cmdModifica"
                 Dim rptcTemp As Janus.Windows.GridEX.GridEX
                 rptcTemp = rptcFA
+                SvuotaDati()
                 Select Case tabModello.SelectedIndex - 1
                     Case Is = 0
                         rptcTemp = rptcFA
@@ -315,9 +316,10 @@ Partial Public Class frmModello
                         End If
                 End Select
 
-                ' The edited row is always written back as an update (True), using Dato(1) to
-                ' Dato(25). That is five more values than an insert passes.
-                AggiungiRiga(rptcTemp, True, basModulo.Dato(1), basModulo.Dato(2), basModulo.Dato(3), basModulo.Dato(4), basModulo.Dato(5), _
+                ' The edited row is written back as an update (True) only when the row dialog
+                ' confirmed it, using Dato(1) to Dato(25). That is five more values than an
+                ' insert passes.
+                If basModulo.Dato(0) = "1" Then AggiungiRiga(rptcTemp, True, basModulo.Dato(1), basModulo.Dato(2), basModulo.Dato(3), basModulo.Dato(4), basModulo.Dato(5), _
                              basModulo.Dato(6), basModulo.Dato(7), basModulo.Dato(8), basModulo.Dato(9), basModulo.Dato(10), basModulo.Dato(11), _
                              basModulo.Dato(12), basModulo.Dato(13), basModulo.Dato(14), basModulo.Dato(15), basModulo.Dato(16), basModulo.Dato(17), _
                              basModulo.Dato(18), basModulo.Dato(19), basModulo.Dato(20), basModulo.Dato(21), basModulo.Dato(22), basModulo.Dato(23), _
@@ -435,8 +437,8 @@ Partial Public Class frmModello
                     ' empty.
                     If Len(lblID.Text) > 0 Then
                         ' The form stays disabled while the print runs, so no other command can
-                        ' change the grids or the saved data. It is enabled again only after
-                        ' CreaStampa returns.
+                        ' change the grids or the saved data. It is enabled again once
+                        ' CreaStampa returns or fails.
                         Me.Enabled = False
                         ' The page templates sit in Modelli\Pagine next to the database file. For
                         ' example, a CartellaDtb of X\dati.mdb gives X\Modelli\Pagine.
@@ -449,8 +451,7 @@ Partial Public Class frmModello
                         ' The False argument and the form reference are passed only to the return
                         ' print. The commitment print below is initialised with the path and
                         ' connection alone.
-                        oStampa.InizializzaStampa(PercorsoBaseJet, basModulo.ConnessioneVista, False, Me)
-                        oStampa.CreaStampa(CStr(Me.lblID.Text))
+                        StampaComunicazione(oStampa, PercorsoBaseJet)
                         Cursor.Current = Cursors.WaitCursor
                         Me.Refresh()
                         oStampa = Nothing
@@ -497,7 +498,7 @@ Partial Public Class frmModello
                             MsgBox("Intermediario non presente", MsgBoxStyle.Information, "Controllo:")
                         End If
                         oStampa = Nothing
-                        Cursor.Current = Cursors.WaitCursor
+                        Cursor.Current = Cursors.Default
                         Me.Enabled = True
                         Me.Refresh()
                     End If
@@ -551,6 +552,16 @@ Partial Public Class frmModello
                     Call EsportaCSVJanus(rptcTemp, Quadro)
                 End If
         End Select
+    End Sub
+
+    Private Sub StampaComunicazione(ByVal oStampa As DllModello2016.clsModelloComunicazione2016, ByVal PercorsoBaseJet As String)
+        Try
+            oStampa.InizializzaStampa(PercorsoBaseJet, basModulo.ConnessioneVista, False, Me)
+            oStampa.CreaStampa(CStr(Me.lblID.Text))
+        Finally
+            Cursor.Current = Cursors.Default
+            Me.Enabled = True
+        End Try
     End Sub
 
 End Class
