@@ -24,10 +24,9 @@ Partial Public Class frmModello
                     nuovariga = dsBL.Tables(NomeTable).NewRow()
                     dsBL.Tables(NomeTable).Rows.Add(nuovariga)
                     nuovariga.BeginEdit()
-                    ' The progressive number is the grid's row count plus one. The grid is
-                    ' refetched only after the insert. Deletions do not renumber, so this can
-                    ' repeat a number still in use.
-                    nuovariga("PROGRESSIVO") = Griglia.RowCount + 1
+                    ' The progressive number is one more than the highest number held by the
+                    ' table's rows. Deletions do not renumber, so gaps may remain.
+                    nuovariga("PROGRESSIVO") = ProssimoProgressivo(nuovariga.Table)
                     nuovariga("COGNOME") = Dato(1)
                     nuovariga("NOME") = Dato(2)
                     nuovariga("DATA_NASCITA") = Dato(3)
@@ -62,7 +61,7 @@ Partial Public Class frmModello
                     nuovariga = dsDF.Tables(NomeTable).NewRow()
                     dsDF.Tables(NomeTable).Rows.Add(nuovariga)
                     nuovariga.BeginEdit()
-                    nuovariga("PROGRESSIVO") = Griglia.RowCount + 1
+                    nuovariga("PROGRESSIVO") = ProssimoProgressivo(nuovariga.Table)
                     nuovariga("CF") = Dato(1)
                     nuovariga("DATA_OP") = Dato(2)
                     nuovariga("IMPORTO") = ClngDaStr(Dato(3))
@@ -73,7 +72,7 @@ Partial Public Class frmModello
                     nuovariga = dsFA.Tables(NomeTable).NewRow()
                     dsFA.Tables(NomeTable).Rows.Add(nuovariga)
                     nuovariga.BeginEdit()
-                    nuovariga("PROGRESSIVO") = Griglia.RowCount + 1
+                    nuovariga("PROGRESSIVO") = ProssimoProgressivo(nuovariga.Table)
                     nuovariga("PIVA") = Dato(1)
                     nuovariga("CF") = Dato(2)
                     nuovariga("DOC_RIEPILOGATIVO") = Dato(3)
@@ -96,7 +95,7 @@ Partial Public Class frmModello
                     nuovariga = dsFE.Tables(NomeTable).NewRow()
                     dsFE.Tables(NomeTable).Rows.Add(nuovariga)
                     nuovariga.BeginEdit()
-                    nuovariga("PROGRESSIVO") = Griglia.RowCount + 1
+                    nuovariga("PROGRESSIVO") = ProssimoProgressivo(nuovariga.Table)
                     nuovariga("PARTITA_IVA") = Dato(1)
                     nuovariga("CODICE_FISCALE") = Dato(2)
                     nuovariga("DOC_RIEPILOGATIVO") = Dato(3)
@@ -114,7 +113,7 @@ Partial Public Class frmModello
                     nuovariga = dsFN.Tables(NomeTable).NewRow()
                     dsFN.Tables(NomeTable).Rows.Add(nuovariga)
                     nuovariga.BeginEdit()
-                    nuovariga("PROGRESSIVO") = Griglia.RowCount + 1
+                    nuovariga("PROGRESSIVO") = ProssimoProgressivo(nuovariga.Table)
                     nuovariga("COGNOME") = Dato(1)
                     nuovariga("NOME") = Dato(2)
                     nuovariga("DATA_NASCITA") = Dato(3)
@@ -137,7 +136,7 @@ Partial Public Class frmModello
                     nuovariga = dsFR.Tables(NomeTable).NewRow()
                     dsFR.Tables(NomeTable).Rows.Add(nuovariga)
                     nuovariga.BeginEdit()
-                    nuovariga("PROGRESSIVO") = Griglia.RowCount + 1
+                    nuovariga("PROGRESSIVO") = ProssimoProgressivo(nuovariga.Table)
                     nuovariga("PARTITA_IVA") = Dato(1)
                     nuovariga("DOC_RIEPILOGATIVO") = Dato(2)
                     nuovariga("DATA_DOC") = Dato(3)
@@ -153,7 +152,7 @@ Partial Public Class frmModello
                     nuovariga = dsNE.Tables(NomeTable).NewRow()
                     dsNE.Tables(NomeTable).Rows.Add(nuovariga)
                     nuovariga.BeginEdit()
-                    nuovariga("PROGRESSIVO") = Griglia.RowCount + 1
+                    nuovariga("PROGRESSIVO") = ProssimoProgressivo(nuovariga.Table)
                     nuovariga("PARTITA_IVA") = Dato(1)
                     nuovariga("CODICE_FISCALE") = Dato(2)
                     nuovariga("DATA_DOC") = Dato(3)
@@ -167,7 +166,7 @@ Partial Public Class frmModello
                     nuovariga = dsNR.Tables(NomeTable).NewRow()
                     dsNR.Tables(NomeTable).Rows.Add(nuovariga)
                     nuovariga.BeginEdit()
-                    nuovariga("PROGRESSIVO") = Griglia.RowCount + 1
+                    nuovariga("PROGRESSIVO") = ProssimoProgressivo(nuovariga.Table)
                     nuovariga("PARTITA_IVA") = Dato(1)
                     nuovariga("DATA_DOC") = Dato(2)
                     nuovariga("DATA_REG") = Dato(3)
@@ -179,7 +178,7 @@ Partial Public Class frmModello
                     nuovariga = dsSA.Tables(NomeTable).NewRow()
                     dsSA.Tables(NomeTable).Rows.Add(nuovariga)
                     nuovariga.BeginEdit()
-                    nuovariga("PROGRESSIVO") = Griglia.RowCount + 1
+                    nuovariga("PROGRESSIVO") = ProssimoProgressivo(nuovariga.Table)
                     nuovariga("CF") = Dato(1)
                     nuovariga("N_OPERAZIONI") = CintDaStr(Dato(2))
                     nuovariga("IMPORTO") = ClngDaStr(Dato(3))
@@ -190,7 +189,7 @@ Partial Public Class frmModello
                     nuovariga = dsSE.Tables(NomeTable).NewRow()
                     dsSE.Tables(NomeTable).Rows.Add(nuovariga)
                     nuovariga.BeginEdit()
-                    nuovariga("PROGRESSIVO") = Griglia.RowCount + 1
+                    nuovariga("PROGRESSIVO") = ProssimoProgressivo(nuovariga.Table)
                     nuovariga("COGNOME") = Dato(1)
                     nuovariga("NOME") = Dato(2)
                     nuovariga("DATA_NASCITA") = Dato(3)
@@ -214,7 +213,7 @@ Partial Public Class frmModello
                     nuovariga = dsTU.Tables(NomeTable).NewRow()
                     dsTU.Tables(NomeTable).Rows.Add(nuovariga)
                     nuovariga.BeginEdit()
-                    nuovariga("PROGRESSIVO") = Griglia.RowCount + 1
+                    nuovariga("PROGRESSIVO") = ProssimoProgressivo(nuovariga.Table)
                     nuovariga("COGNOME") = Dato(1)
                     nuovariga("NOME") = Dato(2)
                     nuovariga("DATA_NASCITA") = Dato(3)
@@ -261,6 +260,16 @@ Partial Public Class frmModello
         End If
 
     End Sub
+
+    Private Function ProssimoProgressivo(ByVal Tabella As DataTable) As Integer
+        Dim nMax As Integer = 0
+        For Each r As DataRow In Tabella.Rows
+            If r.RowState <> DataRowState.Deleted AndAlso Not IsDBNull(r("PROGRESSIVO")) Then
+                nMax = Math.Max(nMax, CInt(r("PROGRESSIVO")))
+            End If
+        Next
+        Return nMax + 1
+    End Function
 
     ''' <summary>
     ''' A row must be selected; SelectedItems(0) throws on an empty selection. The remaining rows
