@@ -31,9 +31,10 @@ Partial Public Class frmModello
             rec.AddNew()
         Else
             rec.Open("SELECT * FROM AB_FRONTESPIZIO WHERE ID=" & CLng(lblID.Text) & "", basModulo.Base, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic, -1)
-            ' The ID on screen has no matching row, so a new cover is appended. lblID keeps its
-            ' old text in this case, because it is only filled from the record when it was empty.
+            ' The ID on screen has no matching row, so a new cover is appended. lblID is cleared
+            ' in this case, so that it is filled from the new record after Update.
             If rec.EOF Then
+                lblID.Text = ""
                 rec.AddNew()
             End If
         End If
@@ -887,6 +888,15 @@ ERR_Salva:
         ' other result continues with the next statement.
         If GestioneERRORE(Err.Number, Err.Description, Me.Text & " Salva", False) <> "N" Then
             Resume Next
+        Else
+            If rec.State <> ADODB.ObjectStateEnum.adStateClosed Then
+                If rec.EditMode <> ADODB.EditModeEnum.adEditNone Then rec.CancelUpdate()
+                rec.Close()
+            End If
+            Me.Cursor = Cursors.Default
+            Me.Enabled = True
+            stbPanelLeftTempo.Visible = False
+            pgbTempo.Visible = False
         End If
 
     End Sub

@@ -14,6 +14,7 @@ Namespace ADODB
         Private Aperto As Boolean
         Private Nuova As Object()
         Private Cambiati As New List(Of Integer)
+        Private Originale As Object()
 
         Public ReadOnly Property State As Integer
             Get
@@ -212,6 +213,23 @@ Namespace ADODB
             Cambiati.Clear()
         End Sub
 
+        ''' <summary>adEditAdd after AddNew, adEditInProgress while the current row has unsaved changes.</summary>
+        Public ReadOnly Property EditMode As EditModeEnum
+            Get
+                ControllaAperto()
+                If Nuova IsNot Nothing Then Return EditModeEnum.adEditAdd
+                Return If(Cambiati.Count > 0, EditModeEnum.adEditInProgress, EditModeEnum.adEditNone)
+            End Get
+        End Property
+
+        ''' <summary>Drops the new row, or gives the current row back the values it had before its unsaved changes.</summary>
+        Public Sub CancelUpdate()
+            ControllaAperto()
+            If Nuova Is Nothing AndAlso Cambiati.Count > 0 Then Righe(Posizione) = Originale
+            Nuova = Nothing
+            Cambiati.Clear()
+        End Sub
+
         Private Shared Function Grezzo(ByVal Lettore As SqliteDataReader, ByVal i As Integer) As Object
             Try
                 Return Lettore.GetValue(i)
@@ -243,6 +261,7 @@ Namespace ADODB
             If Riga Is Nothing Then
                 If Posizione < 0 OrElse Posizione >= Righe.Count Then Throw New InvalidOperationException("Either BOF or EOF is True, or the current record has been deleted.")
                 Riga = Righe(Posizione)
+                If Cambiati.Count = 0 Then Originale = CType(Riga.Clone(), Object())
             End If
             Dim f As Field = Campi(Indice)
             ' What the table keeps reads back as the column's kind: a Boolean or Date stays one.
