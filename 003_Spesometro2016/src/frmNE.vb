@@ -48,8 +48,7 @@ Public Class frmNE
     End Sub
 
     Private Function ControllaDati() As Boolean
-        ' If GestioneERRORE returns "N", the function ends with whatever ControllaDati holds at
-        ' that moment.
+        ' If GestioneERRORE returns "N", the function ends returning False.
         On Error GoTo ChiudiStampa
 
         ControllaDati = True
@@ -118,8 +117,8 @@ Public Class frmNE
             End If
         End If
 
-        ' Only the sum is tested, so 100 and -100 also stop here.
-        If txtIMPORTO.Value + txtIMPOSTA.Value = 0 Then
+        ' Only a row where both are zero stops here.
+        If txtIMPORTO.Value = 0 And txtIMPOSTA.Value = 0 Then
             MsgBox("Campo 'Importo o Imposta' devono essere diversi da 0.", MsgBoxStyle.Exclamation, "Controllo")
             txtIMPORTO.Focus()
             ControllaDati = False
@@ -175,6 +174,8 @@ Public Class frmNE
 ChiudiStampa:
         If GestioneERRORE(Err.Number, Err.Description, Me.Text & " ControllaDati", False) <> "N" Then
             Resume Next
+        Else
+            ControllaDati = False
         End If
     End Function
 
