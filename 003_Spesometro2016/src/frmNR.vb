@@ -56,8 +56,8 @@ Public Class frmNR
             End If
         End If
 
-        ' The sum is zero when both are zero, but also when they cancel, e.g. 100 and -100.
-        If Me.txtIMPORTO.Value + Me.txtIMPOSTA.Value = 0 Then MsgBox("Campo 'Importo o Imposta' devono essere diversi da 0.", vbExclamation, "Controllo") : txtIMPORTO.Focus() : ControllaDati = False : Exit Function
+        ' Amount and tax may not both be zero.
+        If Me.txtIMPORTO.Value = 0 And Me.txtIMPOSTA.Value = 0 Then MsgBox("Campo 'Importo o Imposta' devono essere diversi da 0.", vbExclamation, "Controllo") : txtIMPORTO.Focus() : ControllaDati = False : Exit Function
 
         If Me.txtIMPORTO.Value = 0 Then If MsgBox("Campo 'Importo' uguale a 0. Continuare?", vbQuestion + vbYesNo + vbDefaultButton2, "Controllo") = vbNo Then txtIMPORTO.Focus() : ControllaDati = False : Exit Function
 
