@@ -248,7 +248,7 @@ Public Class frmSE
             If SE = True Then
                 If Not cmbSTATO_ESTERO_DOMICILIO.SelectedValue = "037" Then
                     MsgBox("Lo stato estero del domicilio può essere solo di San Marino", MsgBoxStyle.Exclamation, "Controllo")
-                    txtCODICE_IVA.Focus()
+                    cmbSTATO_ESTERO_DOMICILIO.Focus()
                     ControllaDati = False
                     Exit Function
                 Else
@@ -311,7 +311,7 @@ Public Class frmSE
             If SE = True Then
                 If Not cmbSTATO_ESTERO_SEDE_LEGALE.SelectedValue = "037" Then
                     MsgBox("Lo stato estero della sede legale può essere solo di San Marino", MsgBoxStyle.Exclamation, "Controllo")
-                    txtCODICE_IVA.Focus()
+                    cmbSTATO_ESTERO_SEDE_LEGALE.Focus()
                     ControllaDati = False
                     Exit Function
                 Else
