@@ -258,6 +258,7 @@ Errore_Funzione:
         ' Any answer other than "N" from GestioneERRORE resumes at the statement after the one
         ' that failed.
         If GestioneERRORE(Err.Number, Err.Description, Me.Text & " ControllaDati") <> "N" Then Resume Next
+        ControllaDati = False
     End Function
 
     Private Sub cmdCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdCancel.Click

@@ -115,6 +115,8 @@ Public Class frmDF
 Errore:
         If GestioneERRORE(Err.Number, Err.Description, Me.Text & " ControllaDati", False) <> "N" Then
             Resume Next
+        Else
+            ControllaDati = False
         End If
 
     End Function

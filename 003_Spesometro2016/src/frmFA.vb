@@ -106,6 +106,8 @@ Public Class frmFA
 Errore:
         If GestioneERRORE(Err.Number, Err.Description, Me.Text & " ControllaDati", False) <> "N" Then
             Resume Next
+        Else
+            ControllaDati = False
         End If
 
     End Function

@@ -144,6 +144,7 @@ ControllaDati_Error:
         ' If the handler's answer is not "N", execution continues at the statement after the one
         ' that failed.
         If GestioneERRORE(Err.Number, Err.Description, Me.Text & " ControllaDati", False) <> "N" Then Resume Next
+        ControllaDati = False
 
     End Function
 

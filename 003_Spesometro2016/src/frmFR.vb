@@ -120,6 +120,8 @@ Public Class frmFR
 ERR_Renamed:
         If GestioneERRORE(Err.Number, Err.Description, Me.Text & " " & "ControllaDati", False) <> "N" Then
             Resume Next
+        Else
+            ControllaDati = False
         End If
 
     End Function

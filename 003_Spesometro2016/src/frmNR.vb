@@ -89,6 +89,7 @@ Errore:
         ' Any reply other than "N" resumes after the failing statement, with ControllaDati still
         ' True unless a later check sets it False.
         If GestioneERRORE(Err.Number, Err.Description, Me.Text & " ControllaDati", False) <> "N" Then Resume Next
+        ControllaDati = False
         Exit Function
     End Function
 

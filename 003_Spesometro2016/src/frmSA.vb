@@ -81,6 +81,8 @@ Public Class frmSA
 Errore:
         If GestioneERRORE(Err.Number, Err.Description, Me.Text & " ControllaDati", False) <> "N" Then
             Resume Next
+        Else
+            ControllaDati = False
         End If
 
     End Function

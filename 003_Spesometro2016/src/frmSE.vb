@@ -338,6 +338,7 @@ Public Class frmSE
         Exit Function
 EXITPROCEDURE:
         If GestioneERRORE(Err.Number, Err.Description, Me.Text & " ControllaDati", False) <> "N" Then Resume Next
+        ControllaDati = False
 
     End Function
 

@@ -131,6 +131,8 @@ Public Class frmTU
 Errore:
         If GestioneERRORE(Err.Number, Err.Description, Me.Text & " ControllaDati", False) <> "N" Then
             Resume Next
+        Else
+            ControllaDati = False
         End If
     End Function
 
