@@ -102,19 +102,19 @@ Partial Public Class clsModelloComunicazione2016
         Documento.ShowTextAt(543, 324, Dato(23))
 
         Try
-            Documento.ShowTextAt(136, 372, FormattaADestra(FormatNumber(Dato(24), 0), 30, ""))
-            Documento.ShowTextAt(296, 372, FormattaADestra(FormatNumber(Dato(25), 0), 30, ""))
-            Documento.ShowTextAt(450, 372, FormattaADestra(FormatNumber(Dato(26), 0), 30, ""))
+            ScriviImporto(Documento, 136, 372, Dato(24))
+            ScriviImporto(Documento, 296, 372, Dato(25))
+            ScriviImporto(Documento, 450, 372, Dato(26))
             ' --
-            Documento.ShowTextAt(136, 408, FormattaADestra(FormatNumber(Dato(27), 0), 30, ""))
-            Documento.ShowTextAt(450, 408, FormattaADestra(FormatNumber(Dato(28), 0), 30, ""))
+            ScriviImporto(Documento, 136, 408, Dato(27))
+            ScriviImporto(Documento, 450, 408, Dato(28))
 
-            Documento.ShowTextAt(136, 456, FormattaADestra(FormatNumber(Dato(29), 0), 30, ""))
-            Documento.ShowTextAt(296, 456, FormattaADestra(FormatNumber(Dato(30), 0), 30, ""))
-            Documento.ShowTextAt(450, 456, FormattaADestra(FormatNumber(Dato(31), 0), 30, ""))
+            ScriviImporto(Documento, 136, 456, Dato(29))
+            ScriviImporto(Documento, 296, 456, Dato(30))
+            ScriviImporto(Documento, 450, 456, Dato(31))
             ' --
-            Documento.ShowTextAt(136, 492, FormattaADestra(FormatNumber(Dato(32), 0), 30, ""))
-            Documento.ShowTextAt(450, 492, FormattaADestra(FormatNumber(Dato(33), 0), 30, ""))
+            ScriviImporto(Documento, 136, 492, Dato(32))
+            ScriviImporto(Documento, 450, 492, Dato(33))
 
         Catch ex As Exception
 
@@ -141,19 +141,19 @@ Partial Public Class clsModelloComunicazione2016
         Documento.ShowTextAt(543, 552, Dato(39))
 
         Try
-            Documento.ShowTextAt(136, 600, FormattaADestra(FormatNumber(Dato(40), 0), 30, ""))
-            Documento.ShowTextAt(296, 600, FormattaADestra(FormatNumber(Dato(41), 0), 30, ""))
-            Documento.ShowTextAt(450, 600, FormattaADestra(FormatNumber(Dato(42), 0), 30, ""))
+            ScriviImporto(Documento, 136, 600, Dato(40))
+            ScriviImporto(Documento, 296, 600, Dato(41))
+            ScriviImporto(Documento, 450, 600, Dato(42))
             ' --
-            Documento.ShowTextAt(136, 638, FormattaADestra(FormatNumber(Dato(43), 0), 30, ""))
-            Documento.ShowTextAt(450, 638, FormattaADestra(FormatNumber(Dato(44), 0), 30, ""))
+            ScriviImporto(Documento, 136, 638, Dato(43))
+            ScriviImporto(Documento, 450, 638, Dato(44))
 
-            Documento.ShowTextAt(136, 684, FormattaADestra(FormatNumber(Dato(45), 0), 30, ""))
-            Documento.ShowTextAt(296, 684, FormattaADestra(FormatNumber(Dato(46), 0), 30, ""))
-            Documento.ShowTextAt(450, 684, FormattaADestra(FormatNumber(Dato(47), 0), 30, ""))
+            ScriviImporto(Documento, 136, 684, Dato(45))
+            ScriviImporto(Documento, 296, 684, Dato(46))
+            ScriviImporto(Documento, 450, 684, Dato(47))
             ' --
-            Documento.ShowTextAt(136, 720, FormattaADestra(FormatNumber(Dato(48), 0), 30, ""))
-            Documento.ShowTextAt(450, 720, FormattaADestra(FormatNumber(Dato(49), 0), 30, ""))
+            ScriviImporto(Documento, 136, 720, Dato(48))
+            ScriviImporto(Documento, 450, 720, Dato(49))
 
         Catch ex As Exception
 

@@ -155,6 +155,9 @@ Partial Public Class clsModelloComunicazione2016
         '14
         Try
             pdfDocument.ShowTextAt(134, 206, basModulo.FormattaADestra(FormatNumber(Dato(22), 0), 30, ""))
+        Catch ex As Exception
+        End Try
+        Try
             pdfDocument.ShowTextAt(266, 206, basModulo.FormattaADestra(FormatNumber(Dato(23), 0), 30, ""))
         Catch ex As Exception
         End Try
@@ -201,6 +204,9 @@ Partial Public Class clsModelloComunicazione2016
         Try
             ' This block places its amounts 46 points below the VAT row, while customer 2 uses 48.
             pdfDocument.ShowTextAt(134, 288, basModulo.FormattaADestra(FormatNumber(Dato(33), 0), 30, ""))
+        Catch ex As Exception
+        End Try
+        Try
             pdfDocument.ShowTextAt(266, 288, basModulo.FormattaADestra(FormatNumber(Dato(34), 0), 30, ""))
         Catch ex As Exception
         End Try
@@ -248,6 +254,9 @@ Partial Public Class clsModelloComunicazione2016
         Try
             ' This block places its amounts 44 points below the VAT row, as does customer 9.
             pdfDocument.ShowTextAt(134, 370, basModulo.FormattaADestra(FormatNumber(Dato(44), 0), 30, ""))
+        Catch ex As Exception
+        End Try
+        Try
             pdfDocument.ShowTextAt(266, 370, basModulo.FormattaADestra(FormatNumber(Dato(45), 0), 30, ""))
 
         Catch ex As Exception
@@ -294,6 +303,9 @@ Partial Public Class clsModelloComunicazione2016
         '14
         Try
             pdfDocument.ShowTextAt(134, 456, basModulo.FormattaADestra(FormatNumber(Dato(55), 0), 30, ""))
+        Catch ex As Exception
+        End Try
+        Try
             pdfDocument.ShowTextAt(266, 456, basModulo.FormattaADestra(FormatNumber(Dato(56), 0), 30, ""))
         Catch ex As Exception
         End Try
@@ -339,6 +351,9 @@ Partial Public Class clsModelloComunicazione2016
         '14
         Try
             pdfDocument.ShowTextAt(134, 540, basModulo.FormattaADestra(FormatNumber(Dato(66), 0), 30, ""))
+        Catch ex As Exception
+        End Try
+        Try
             pdfDocument.ShowTextAt(266, 540, basModulo.FormattaADestra(FormatNumber(Dato(67), 0), 30, ""))
         Catch ex As Exception
         End Try
@@ -384,6 +399,9 @@ Partial Public Class clsModelloComunicazione2016
         '14
         Try
             pdfDocument.ShowTextAt(134, 624, basModulo.FormattaADestra(FormatNumber(Dato(77), 0), 30, ""))
+        Catch ex As Exception
+        End Try
+        Try
             pdfDocument.ShowTextAt(266, 624, basModulo.FormattaADestra(FormatNumber(Dato(78), 0), 30, ""))
         Catch ex As Exception
         End Try
@@ -429,6 +447,9 @@ Partial Public Class clsModelloComunicazione2016
         '14
         Try
             pdfDocument.ShowTextAt(134, 708, basModulo.FormattaADestra(FormatNumber(Dato(88), 0), 30, ""))
+        Catch ex As Exception
+        End Try
+        Try
             pdfDocument.ShowTextAt(266, 708, basModulo.FormattaADestra(FormatNumber(Dato(89), 0), 30, ""))
         Catch ex As Exception
         End Try
@@ -474,6 +495,9 @@ Partial Public Class clsModelloComunicazione2016
         '14
         Try
             pdfDocument.ShowTextAt(134, 790, basModulo.FormattaADestra(FormatNumber(Dato(99), 0), 30, ""))
+        Catch ex As Exception
+        End Try
+        Try
             pdfDocument.ShowTextAt(266, 790, basModulo.FormattaADestra(FormatNumber(Dato(100), 0), 30, ""))
         Catch ex As Exception
         End Try

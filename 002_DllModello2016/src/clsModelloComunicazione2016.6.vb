@@ -83,9 +83,13 @@ Partial Public Class clsModelloComunicazione2016
 
 
         Try
-            ' If FormatNumber cannot convert Dato(11), the Catch also skips Dato(12). Both amount
-            ' boxes are then left empty while the rest of the page is still saved.
+            ' If FormatNumber cannot convert Dato(11), only its box is left empty. Dato(12) has its
+            ' own Try, and the rest of the page is still saved.
             objB.ShowTextAt(134, 120, FormattaADestra(FormatNumber(Dato(11), 0), 50, ""))
+        Catch ex As Exception
+
+        End Try
+        Try
             objB.ShowTextAt(266, 120, FormattaADestra(FormatNumber(Dato(12), 0), 50, ""))
         Catch ex As Exception
 
@@ -172,9 +176,13 @@ Partial Public Class clsModelloComunicazione2016
         objC.ShowTextAt(505, 74, Dato(8))
 
         Try
-            ' Here the width passed is 30, not the 50 used on the other page. A failure on Dato(9)
-            ' also skips Dato(10), but each row has its own Try, so the rows below still print.
+            ' Here the width passed is 30, not the 50 used on the other page. Each amount has its
+            ' own Try, so a failure on Dato(9) leaves Dato(10) and the rows below printed.
             objC.ShowTextAt(144, 96, FormattaADestra(FormatNumber(Dato(9), 0), 30, ""))
+        Catch ex As Exception
+
+        End Try
+        Try
             objC.ShowTextAt(268, 96, FormattaADestra(FormatNumber(Dato(10), 0), 30, ""))
         Catch ex As Exception
 
@@ -203,6 +211,10 @@ Partial Public Class clsModelloComunicazione2016
 
         Try
             objC.ShowTextAt(144, 156, FormattaADestra(FormatNumber(Dato(18), 0), 30, ""))
+        Catch ex As Exception
+
+        End Try
+        Try
             objC.ShowTextAt(268, 156, FormattaADestra(FormatNumber(Dato(19), 0), 30, ""))
         Catch ex As Exception
 
@@ -228,6 +240,10 @@ Partial Public Class clsModelloComunicazione2016
 
         Try
             objC.ShowTextAt(144, 216, FormattaADestra(FormatNumber(Dato(27), 0), 30, ""))
+        Catch ex As Exception
+
+        End Try
+        Try
             objC.ShowTextAt(268, 216, FormattaADestra(FormatNumber(Dato(28), 0), 30, ""))
         Catch ex As Exception
 
@@ -254,6 +270,10 @@ Partial Public Class clsModelloComunicazione2016
 
         Try
             objC.ShowTextAt(144, 276, FormattaADestra(FormatNumber(Dato(36), 0), 30, ""))
+        Catch ex As Exception
+
+        End Try
+        Try
             objC.ShowTextAt(268, 276, FormattaADestra(FormatNumber(Dato(37), 0), 30, ""))
         Catch ex As Exception
 
@@ -279,6 +299,10 @@ Partial Public Class clsModelloComunicazione2016
 
         Try
             objC.ShowTextAt(144, 336, FormattaADestra(FormatNumber(Dato(45), 0), 30, ""))
+        Catch ex As Exception
+
+        End Try
+        Try
             objC.ShowTextAt(268, 336, FormattaADestra(FormatNumber(Dato(46), 0), 30, ""))
         Catch ex As Exception
 
@@ -304,6 +328,10 @@ Partial Public Class clsModelloComunicazione2016
 
         Try
             objC.ShowTextAt(144, 396, FormattaADestra(FormatNumber(Dato(54), 0), 30, ""))
+        Catch ex As Exception
+
+        End Try
+        Try
             objC.ShowTextAt(268, 396, FormattaADestra(FormatNumber(Dato(55), 0), 30, ""))
         Catch ex As Exception
 
@@ -330,6 +358,10 @@ Partial Public Class clsModelloComunicazione2016
 
         Try
             objC.ShowTextAt(144, 456, FormattaADestra(FormatNumber(Dato(63), 0), 30, ""))
+        Catch ex As Exception
+
+        End Try
+        Try
             objC.ShowTextAt(268, 456, FormattaADestra(FormatNumber(Dato(64), 0), 30, ""))
         Catch ex As Exception
 
@@ -356,6 +388,10 @@ Partial Public Class clsModelloComunicazione2016
 
         Try
             objC.ShowTextAt(144, 516, FormattaADestra(FormatNumber(Dato(72), 0), 30, ""))
+        Catch ex As Exception
+
+        End Try
+        Try
             objC.ShowTextAt(268, 516, FormattaADestra(FormatNumber(Dato(73), 0), 30, ""))
         Catch ex As Exception
 
@@ -383,6 +419,10 @@ Partial Public Class clsModelloComunicazione2016
 
         Try
             objC.ShowTextAt(144, 576, FormattaADestra(FormatNumber(Dato(81), 0), 30, ""))
+        Catch ex As Exception
+
+        End Try
+        Try
             objC.ShowTextAt(268, 576, FormattaADestra(FormatNumber(Dato(82), 0), 30, ""))
         Catch ex As Exception
 
@@ -410,6 +450,10 @@ Partial Public Class clsModelloComunicazione2016
 
         Try
             objC.ShowTextAt(144, 638, FormattaADestra(FormatNumber(Dato(90), 0), 30, ""))
+        Catch ex As Exception
+
+        End Try
+        Try
             objC.ShowTextAt(268, 638, FormattaADestra(FormatNumber(Dato(91), 0), 30, ""))
         Catch ex As Exception
 

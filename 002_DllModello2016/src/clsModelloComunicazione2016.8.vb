@@ -46,7 +46,7 @@ Partial Public Class clsModelloComunicazione2016
         A.ShowTextAt(345, 218, Dato(20))
         A.ShowTextAt(420, 218, Dato(21))
         ' FormatNumber with 0 decimals throws on a non-numeric value such as an empty string. The
-        ' catch then leaves that amount blank; in this row each amount has its own Try, so one
+        ' catch then leaves that amount blank; each amount has its own Try, so one
         ' failing does not skip the other.
         Try
             A.ShowTextAt(144, 240, FormattaADestra(FormatNumber(Dato(22), 0), 30, ""))
@@ -78,6 +78,9 @@ Partial Public Class clsModelloComunicazione2016
         A.ShowTextAt(386, 422, Dato(43))
         Try
             A.ShowTextAt(144, 444, FormattaADestra(FormatNumber(Dato(44), 0), 30, ""))
+        Catch ex As Exception
+        End Try
+        Try
             A.ShowTextAt(282, 444, FormattaADestra(FormatNumber(Dato(45), 0), 30, ""))
         Catch ex As Exception
         End Try
@@ -103,6 +106,9 @@ Partial Public Class clsModelloComunicazione2016
         A.ShowTextAt(420, 626, Dato(65))
         Try
             A.ShowTextAt(144, 646, FormattaADestra(FormatNumber(Dato(66), 0), 30, ""))
+        Catch ex As Exception
+        End Try
+        Try
             A.ShowTextAt(282, 646, FormattaADestra(FormatNumber(Dato(67), 0), 30, ""))
         Catch ex As Exception
         End Try
@@ -188,6 +194,9 @@ Partial Public Class clsModelloComunicazione2016
         A.ShowTextAt(418, 376, Dato(37))
         Try
             A.ShowTextAt(144, 396, FormattaADestra(FormatNumber(Dato(38), 0), 30, ""))
+        Catch ex As Exception
+        End Try
+        Try
             A.ShowTextAt(277, 396, FormattaADestra(FormatNumber(Dato(39), 0), 30, ""))
         Catch ex As Exception
         End Try
@@ -210,6 +219,9 @@ Partial Public Class clsModelloComunicazione2016
         A.ShowTextAt(418, 554, Dato(56))
         Try
             A.ShowTextAt(144, 576, FormattaADestra(FormatNumber(Dato(57), 0), 30, ""))
+        Catch ex As Exception
+        End Try
+        Try
             A.ShowTextAt(277, 576, FormattaADestra(FormatNumber(Dato(58), 0), 30, ""))
         Catch ex As Exception
         End Try
