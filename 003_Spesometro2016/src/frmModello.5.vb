@@ -490,10 +490,7 @@ Partial Public Class frmModello
                         oStampa = New DllModello2016.clsModelloImpegnoATrasmettere2016
                         Cursor.Current = Cursors.WaitCursor
                         If Len(vstrIntermediario) > 0 Then
-                            oStampa.InizializzaStampa(PercorsoBaseJet, basModulo.ConnessioneVista)
-                            Me.Refresh()
-                            Cursor.Current = Cursors.WaitCursor
-                            oStampa.CreaStampa(CStr(Me.lblID.Text))
+                            StampaImpegno(oStampa, PercorsoBaseJet)
                         Else
                             MsgBox("Intermediario non presente", MsgBoxStyle.Information, "Controllo:")
                         End If
@@ -557,6 +554,18 @@ Partial Public Class frmModello
     Private Sub StampaComunicazione(ByVal oStampa As DllModello2016.clsModelloComunicazione2016, ByVal PercorsoBaseJet As String)
         Try
             oStampa.InizializzaStampa(PercorsoBaseJet, basModulo.ConnessioneVista, False, Me)
+            oStampa.CreaStampa(CStr(Me.lblID.Text))
+        Finally
+            Cursor.Current = Cursors.Default
+            Me.Enabled = True
+        End Try
+    End Sub
+
+    Private Sub StampaImpegno(ByVal oStampa As DllModello2016.clsModelloImpegnoATrasmettere2016, ByVal PercorsoBaseJet As String)
+        Try
+            oStampa.InizializzaStampa(PercorsoBaseJet, basModulo.ConnessioneVista)
+            Me.Refresh()
+            Cursor.Current = Cursors.WaitCursor
             oStampa.CreaStampa(CStr(Me.lblID.Text))
         Finally
             Cursor.Current = Cursors.Default
