@@ -790,6 +790,14 @@ errori:
         ' The return value of GestioneERRORE decides between continuing and leaving the sub.
         If GestioneERRORE(Err.Number, Err.Description, "Importazione dati dettaglio ZallaFen Parc", False) <> "N" Then
             Resume Next
+        Else
+            basModulo.InsRigoDaImportazione = False
+            frmModello.stbPanelLeftTempo.Visible = False
+            frmModello.pgbTempo.Visible = False
+            frmModello.Enabled = True
+            frmModello.UseWaitCursor = False
+            frmModello.Cursor = Cursors.Default
+            If BaseMondoJalvevioParcellazione.State = ADODB.ObjectStateEnum.adStateOpen Then BaseMondoJalvevioParcellazione.Close()
         End If
     End Sub
 #End Region
