@@ -138,7 +138,9 @@ Partial Module basImportaZallaFen
                     ' with 1000/220 and 500/50 adds 1 to FARicSemplif, 1500 to FARicImpTotSogg and
                     ' 270 to FARicImposteTot. If only slot 3 qualifies, the sums grow by 500 and
                     ' 50 but no document is counted.
-                    If CodiceIVADaconsiderare(adodettagli.Fields("CodIVA1").Value) Then CDA = True
+                    If Not IsDBNull(adodettagli.Fields("CodIVA1").Value) Then
+                        If CodiceIVADaconsiderare(adodettagli.Fields("CodIVA1").Value) Then CDA = True
+                    End If
                     If CDA Then
                         Skip = True
                         If adodettagli.Fields("tipodoc").Value = "2" Then
@@ -326,8 +328,8 @@ Partial Module basImportaZallaFen
 
 
                 ' Skip is True once at least one VAT slot of this party qualified. Parties with no
-                ' qualifying slot get no row.
-                If Skip Then
+                ' qualifying slot, or whose identifiers already have a row, get no row.
+                If Skip AndAlso CercaCFPIVAInItem(rg, 1, Dato(1), 2, Dato(2)) Is Nothing Then
 
                     ' Row layout of this pass. Dato(4) is issued invoices plus received notes
                     ' (counted on slot 1), and Dato(5) is issued notes plus received invoices.
