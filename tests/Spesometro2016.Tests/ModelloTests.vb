@@ -169,6 +169,18 @@ Public Class ModelloTests
                 f.txtIMPORTO.Value = -50
                 f.txtIMPOSTA.Value = -11
             End Sub)
+            ' An amount and a tax that cancel out are not both zero: the row goes in (then out).
+            p.Quando(Of Spesometro2016.frmNR)(Sub(f)
+                f.txtPARTITA_IVA.Text = "01111111116"
+                f.txtIMPORTO.Value = 11
+                f.txtIMPOSTA.Value = -11
+                f.cmdOK.PerformClick()
+                If f.Visible Then f.Hide()
+            End Sub)
+            Programma.Comando(Modello, "cmdInserisci")
+            Assert.Equal(2, Modello.rptcNR.RowCount)
+            Modello.rptcNR.Row = 1
+            Programma.Comando(Modello, "cmdElimina")
             Inserisci(Of Spesometro2016.frmFN)(p, Modello, 9, Sub(f)
                 f.txtCOGNOME.Text = "SMITH"
                 f.txtNOME.Text = "JOHN"

@@ -252,6 +252,13 @@ Public Class ServiziTests
             Modello = ApriModello(p, "SE")
             Assert.Equal("", Modello.lblID.Text)
             Assert.Equal("06", Modello.udMese.Text)
+            ' Saved for December: a new one proposes January.
+            Modello.udMese.Text = "12"
+            p.Risposta(DialogResult.Yes, DialogResult.No)
+            Programma.Comando(Modello, "cmdCambiaModello")
+            Programma.Attendi(Function() Modello.IsDisposed)
+            Modello = ApriModello(p, "SE")
+            Assert.Equal("01", Modello.udMese.Text)
             p.Risposta(DialogResult.No)
             Programma.Comando(Modello, "cmdCambiaModello")
             Programma.Attendi(Function() Modello.IsDisposed)
