@@ -1121,12 +1121,7 @@ errImportaDettagliato:
             ' inside a loop for the current document.
             Resume Next
         Else
-            InsRigoDaImportazione = False
-            frmModello.stbPanelLeftTempo.Visible = False
-            frmModello.pgbTempo.Visible = False
-            frmModello.Enabled = True
-            frmModello.UseWaitCursor = False
-            frmModello.Cursor = Cursors.Default
+            RiabilitaModello()
             If BaseMondoJalvevioFatturazione.State = ObjectStateEnum.adStateOpen Then BaseMondoJalvevioFatturazione.Close()
         End If
     End Sub

@@ -508,12 +508,7 @@ errImportaAggregati:
         ' statement after the failing one, so later fields, rows and grids are still processed.
         ' "N" leaves the sub.
         If GestioneERRORE(Err.Number, Err.Description, "Importazione dati aggregati Abaco", False) <> "N" Then Resume Next
-        InsRigoDaImportazione = False
-        frmModello.stbPanelLeftTempo.Visible = False
-        frmModello.pgbTempo.Visible = False
-        frmModello.Enabled = True
-        frmModello.UseWaitCursor = False
-        frmModello.Cursor = Cursors.Default
+        RiabilitaModello()
         If BaseJalvevio.State = ADODB.ObjectStateEnum.adStateOpen Then BaseJalvevio.Close()
     End Sub
 
@@ -1221,12 +1216,7 @@ errImportaAggregati:
 
 errImportaDettagliato:
         If GestioneERRORE(Err.Number, Err.Description, "Importazione dati dettaglio Abaco", False) <> "N" Then Resume Next
-        InsRigoDaImportazione = False
-        frmModello.stbPanelLeftTempo.Visible = False
-        frmModello.pgbTempo.Visible = False
-        frmModello.Enabled = True
-        frmModello.UseWaitCursor = False
-        frmModello.Cursor = Cursors.Default
+        RiabilitaModello()
         If BaseJalvevio.State = ADODB.ObjectStateEnum.adStateOpen Then BaseJalvevio.Close()
     End Sub
 

@@ -1219,12 +1219,7 @@ errImportaAggregati:
             Resume Next
         End If
 
-        InsRigoDaImportazione = False
-        frmModello.stbPanelLeftTempo.Visible = False
-        frmModello.pgbTempo.Visible = False
-        frmModello.Enabled = True
-        frmModello.UseWaitCursor = False
-        frmModello.Cursor = Cursors.Default
+        RiabilitaModello()
         If BaseMondoJalvevioFatturazione.State <> ObjectStateEnum.adStateClosed Then
             BaseMondoJalvevioFatturazione.Close()
         End If

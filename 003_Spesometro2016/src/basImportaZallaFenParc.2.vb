@@ -1135,12 +1135,7 @@ gestisci_errore:
             If rs_fatt IsNot Nothing AndAlso rs_fatt.State = ADODB.ObjectStateEnum.adStateOpen Then rs_fatt.Close()
             If rs_ana IsNot Nothing AndAlso rs_ana.State = ADODB.ObjectStateEnum.adStateOpen Then rs_ana.Close()
             If basModulo.BaseMondoJalvevioParcellazione.State = ADODB.ObjectStateEnum.adStateOpen Then basModulo.BaseMondoJalvevioParcellazione.Close()
-            basModulo.InsRigoDaImportazione = False
-            frmModello.stbPanelLeftTempo.Visible = False
-            frmModello.pgbTempo.Visible = False
-            frmModello.Enabled = True
-            frmModello.UseWaitCursor = False
-            frmModello.Cursor = Cursors.Default
+            RiabilitaModello()
         End If
     End Sub
 

@@ -791,12 +791,7 @@ errori:
         If GestioneERRORE(Err.Number, Err.Description, "Importazione dati dettaglio ZallaFen Parc", False) <> "N" Then
             Resume Next
         Else
-            basModulo.InsRigoDaImportazione = False
-            frmModello.stbPanelLeftTempo.Visible = False
-            frmModello.pgbTempo.Visible = False
-            frmModello.Enabled = True
-            frmModello.UseWaitCursor = False
-            frmModello.Cursor = Cursors.Default
+            RiabilitaModello()
             If BaseMondoJalvevioParcellazione.State = ADODB.ObjectStateEnum.adStateOpen Then BaseMondoJalvevioParcellazione.Close()
         End If
     End Sub

@@ -31,6 +31,16 @@ Public Module basModulo
     ''' </summary>
     Public InsRigoDaImportazione As Boolean = False
 
+    ''' <summary>After an import stopped on an error: the return editor usable again, as at the end of an import.</summary>
+    Public Sub RiabilitaModello()
+        InsRigoDaImportazione = False
+        frmModello.stbPanelLeftTempo.Visible = False
+        frmModello.pgbTempo.Visible = False
+        frmModello.Enabled = True
+        frmModello.UseWaitCursor = False
+        frmModello.Cursor = Cursors.Default
+    End Sub
+
     ''' <summary>
     ''' Answers of frmSceltaModello and frmRicerca.
     ''' </summary>
