@@ -1,4 +1,4 @@
-' Stand-in for the Chilkat CSV component (Chilkat.Csv), with the members 003's frmImportaCSV
+' Stand-in for the Chilkat CSV component (Chilkat.Csv), with the members Spesometro2016's frmImportaCSV
 ' calls: the file is read with the chosen delimiter, fields may be quoted ("" inside quotes is a
 ' quote, and a quoted field may hold the delimiter or line breaks), the first row is taken as the
 ' column names when HasColumnNames is set, and empty lines are skipped.

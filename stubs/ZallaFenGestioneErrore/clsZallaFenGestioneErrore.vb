@@ -1,5 +1,5 @@
 ' Stand-in for the maker's error reporter ZallaFenGestioneErrore (clsZallaFenGestioneErrore), as
-' 003's basGestioneErrore calls it.
+' Spesometro2016's basGestioneErrore calls it.
 
 Namespace ZallaFenGestioneErrore
 

@@ -1,4 +1,4 @@
-' The print of 002 (DllModello2016): the return and the intermediary's commitment as one PDF, on a
+' The print of DllModello2016: the return and the intermediary's commitment as one PDF, on a
 ' database made from dati.sql and the placeholder page templates, in a temp folder.
 Public Class StampaTests
     Implements IDisposable
