@@ -298,10 +298,10 @@ Module basImportaAbaco
             End If
             Do While Not ElencoQuery.EOF
                 ' BL takes foreign parties whose state carries neither the BL nor the IntraUE
-                ' flag. AnaEsteraNoBL_e_NoIntra returns True when either flag is set, hence the
+                ' flag. AnaEsteraBL_o_Intra returns True when either flag is set, hence the
                 ' Not.
                 If AnaEstera(ElencoQuery.Fields("CodCF").Value) Then
-                    If Not AnaEsteraNoBL_e_NoIntra(ElencoQuery.Fields("CodCF").Value) Then
+                    If Not AnaEsteraBL_o_Intra(ElencoQuery.Fields("CodCF").Value) Then
                         SvuotaDato()
                         AnagraficaQuery = New ADODB.Recordset
                         AnagraficaQuery.Open("SELECT * FROM Anagrafiche WHERE CodiceAna='" & SqlTesto(ElencoQuery.Fields("CodCF").Value) & "'", BaseJalvevio, 1, 1)
@@ -695,7 +695,7 @@ errImportaAggregati:
                     Else
                         ' A foreign supplier whose state has neither flag appears in FR only for a
                         ' self-invoice. The row then carries the company's own VAT number.
-                        If Not AnaEsteraNoBL_e_NoIntra(MovimentoQuery.Fields("CodCF").Value) Then
+                        If Not AnaEsteraBL_o_Intra(MovimentoQuery.Fields("CodCF").Value) Then
                             If MovimentoQuery.Fields("Autofattura").Value Then
                                 ' PIVAAna is given the company code here, not the supplier code.
                                 PIVAAzienda = PIVAAna(CodAnaAzienda)
@@ -960,7 +960,7 @@ errImportaAggregati:
                 Do While Not MovimentoQuery.EOF
                     ' Only foreign parties whose state has neither flag are taken, as in BL.
                     If AnaEstera(MovimentoQuery.Fields("CodCF").Value) Then
-                        If Not AnaEsteraNoBL_e_NoIntra(MovimentoQuery.Fields("CodCF").Value) Then
+                        If Not AnaEsteraBL_o_Intra(MovimentoQuery.Fields("CodCF").Value) Then
                             SvuotaDato()
                             AnagraficaFN = New ADODB.Recordset
                             StatoFN = New ADODB.Recordset
@@ -1088,7 +1088,7 @@ errImportaAggregati:
                 End If
                 Do While Not MovimentoQuery.EOF
                     If AnaEstera(MovimentoQuery.Fields("CodCF").Value) Then
-                        If Not AnaEsteraNoBL_e_NoIntra(MovimentoQuery.Fields("CodCF").Value) Then
+                        If Not AnaEsteraBL_o_Intra(MovimentoQuery.Fields("CodCF").Value) Then
                             SvuotaDato()
                             AnagraficaSE = New ADODB.Recordset
                             StatoSE = New ADODB.Recordset
@@ -1284,13 +1284,13 @@ errAnaEstera:
     ''' Returns True when the party's state is flagged BL or IntraUE. Returns False for domestic
     ''' parties, unknown codes, and states missing from StatiEsteri.
     ''' </summary>
-    Private Function AnaEsteraNoBL_e_NoIntra(ByVal CodiceAna As String) As Boolean
-        On Error GoTo errAnaEsteraNoBL_e_NoIntra
+    Private Function AnaEsteraBL_o_Intra(ByVal CodiceAna As String) As Boolean
+        On Error GoTo errAnaEsteraBL_o_Intra
         Dim AnaQuery As ADODB.Recordset
         Dim StatiQuery As ADODB.Recordset
         AnaQuery = New ADODB.Recordset
         StatiQuery = New ADODB.Recordset
-        AnaEsteraNoBL_e_NoIntra = False
+        AnaEsteraBL_o_Intra = False
         AnaQuery.Open("SELECT IDStato FROM Anagrafiche WHERE CodiceAna='" & SqlTesto(CodiceAna) & "'", BaseJalvevio, 1, 1)
         If Not AnaQuery.EOF Then
             If IsDBNull(AnaQuery.Fields("IDStato").Value) = False Then
@@ -1298,10 +1298,10 @@ errAnaEstera:
                     StatiQuery.Open("SELECT * FROM StatiEsteri WHERE ID=" & AnaQuery.Fields("IDStato").Value & "", BaseJalvevio, 1, 1)
                     If Not StatiQuery.EOF Then
                         If StatiQuery.Fields("BL").Value Then
-                            AnaEsteraNoBL_e_NoIntra = True
+                            AnaEsteraBL_o_Intra = True
                         End If
                         If StatiQuery.Fields("IntraUE").Value Then
-                            AnaEsteraNoBL_e_NoIntra = True
+                            AnaEsteraBL_o_Intra = True
                         End If
                     End If
                     StatiQuery.Close()
@@ -1310,7 +1310,7 @@ errAnaEstera:
         End If
         AnaQuery.Close()
         Exit Function
-errAnaEsteraNoBL_e_NoIntra:
+errAnaEsteraBL_o_Intra:
         If GestioneERRORE(Err.Number, Err.Description, "AnaEsteraNoBL_e_NoIntra", False) <> "N" Then Resume Next
     End Function
 

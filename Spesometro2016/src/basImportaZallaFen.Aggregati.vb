@@ -635,9 +635,9 @@ AggiungiProgressiveB:
             ' AggiungiProgressive and still advance the bar.
             If AnaEstera(adotestate.Fields("CODICEANA").Value, "C") Then
 
-                ' Foreign customers flagged by AnaEsteraNoBL_e_NoIntra get no row but still
+                ' Foreign customers flagged by AnaEsteraBL_o_Intra get no row but still
                 ' advance the bar.
-                If AnaEsteraNoBL_e_NoIntra(adotestate.Fields("CODICEANA").Value, "C") Then GoTo AggiungiProgressive
+                If AnaEsteraBL_o_Intra(adotestate.Fields("CODICEANA").Value, "C") Then GoTo AggiungiProgressive
 
                 Call SvuotaDato()
                 Dim adoclienti As ADODB.Recordset
@@ -975,7 +975,7 @@ ProssimoCliente:
             ' "F" looks the party up as a supplier. Domestic suppliers get nothing in this pass.
             If AnaEstera(adotestate.Fields("CODICEANA").Value, "F") Then
                 ' Excluded foreign suppliers still advance the bar.
-                If AnaEsteraNoBL_e_NoIntra(adotestate.Fields("CODICEANA").Value, "F") Then GoTo AggiungiProgressive2
+                If AnaEsteraBL_o_Intra(adotestate.Fields("CODICEANA").Value, "F") Then GoTo AggiungiProgressive2
 
                 Call SvuotaDato()
                 Dim adofornitori As ADODB.Recordset

@@ -349,7 +349,7 @@ Partial Module basImportaZallaFen
                     ' A foreign supplier for which this check returns False is still written to
                     ' FR, but with the VAT number looked up for CodAnaAzienda rather than for the
                     ' document's counterparty. Other foreign suppliers add no row here.
-                    If AnaEsteraNoBL_e_NoIntra(rstVEN.Fields.Item("CODICEANA").Value, "F") = False Then
+                    If AnaEsteraBL_o_Intra(rstVEN.Fields.Item("CODICEANA").Value, "F") = False Then
 
                         'è una condizione che non dovrebbe mai verificarsi ....
                         'serve solo in aree estere per avere le fatture italiane per spese trasporto  e scarico registrate in testate di acquisto.
@@ -701,7 +701,7 @@ Partial Module basImportaZallaFen
 
 
             ' This is the same query as FE. Here the loop keeps the foreign customers for which
-            ' AnaEsteraNoBL_e_NoIntra returns False, so each sales document goes to FE, to FN, or
+            ' AnaEsteraBL_o_Intra returns False, so each sales document goes to FE, to FN, or
             ' to neither.
             rstVEN.Open("SELECT * FROM TESTATEDOC WHERE CODICEAZ=" & CLng(CodAnaAzienda) & " AND YEAR(DATAFATTURA)=" & Anno & _
                       " AND (TIPODOC='1' OR TIPODOC='4'  OR TIPODOC='7'  OR TIPODOC='8')", BaseMondoJalvevioFatturazione, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockReadOnly)
@@ -725,7 +725,7 @@ Partial Module basImportaZallaFen
                 If AnaEstera(rstVEN.Fields.Item("codiceana").Value, "C") = True Then
 
                     'estrazione per scartare i clienti esteri
-                    If AnaEsteraNoBL_e_NoIntra(rstVEN.Fields.Item("codiceana").Value, "C") = False Then
+                    If AnaEsteraBL_o_Intra(rstVEN.Fields.Item("codiceana").Value, "C") = False Then
 
                         SvuotaDato()
 
@@ -894,7 +894,7 @@ Partial Module basImportaZallaFen
             rpt = frmModello.rptcSE
 
             ' The same received notes as NR. SE keeps the foreign suppliers for which
-            ' AnaEsteraNoBL_e_NoIntra returns False.
+            ' AnaEsteraBL_o_Intra returns False.
             rstVEN.Open("SELECT * FROM TESTATEDOCACQ WHERE CODICEAZ=" & CLng(CodAnaAzienda) & " AND YEAR(DATAOPERAZIONE)='" & Anno & "' AND TIPODOC='N'", BaseMondoJalvevioFatturazione, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockReadOnly)
 
             If Not rstVEN.EOF Then
@@ -915,7 +915,7 @@ Partial Module basImportaZallaFen
                 If AnaEstera(rstVEN.Fields.Item("codiceana").Value, "F") = True Then
 
                     'estrazione per scartare i fornitori esteri
-                    If AnaEsteraNoBL_e_NoIntra(rstVEN.Fields.Item("codiceana").Value, "F") = False Then
+                    If AnaEsteraBL_o_Intra(rstVEN.Fields.Item("codiceana").Value, "F") = False Then
 
                         SvuotaDato()
 

@@ -141,15 +141,15 @@ errAnaEstera:
     ''' has BL or IntraUE set. It returns False for an empty code, a missing country row, or a row
     ''' with neither flag set.
     ''' </summary>
-    Private Function AnaEsteraNoBL_e_NoIntra(ByVal CodiceAna As String, _
+    Private Function AnaEsteraBL_o_Intra(ByVal CodiceAna As String, _
                                              ByVal Tipo As String) As Boolean
                                             
-        On Error GoTo errAnaEsteraNoBL_e_NoIntra
+        On Error GoTo errAnaEsteraBL_o_Intra
         
         Dim RsCliFor As New ADODB.Recordset
         Dim RsStato As New ADODB.Recordset
         
-        AnaEsteraNoBL_e_NoIntra = False
+        AnaEsteraBL_o_Intra = False
         Select Case Tipo
             Case "C"
                 RsCliFor.Open( _
@@ -179,10 +179,10 @@ errAnaEstera:
                     ' A matching country row with neither flag set leaves the result False.
                     If Not RsStato.EOF Then
                         If RsStato.Fields("BL").Value Then
-                            AnaEsteraNoBL_e_NoIntra = True
+                            AnaEsteraBL_o_Intra = True
                         End If
                         If RsStato.Fields("IntraUE").Value Then
-                            AnaEsteraNoBL_e_NoIntra = True
+                            AnaEsteraBL_o_Intra = True
                         End If
                     End If
                     RsStato.Close
@@ -192,7 +192,7 @@ errAnaEstera:
         RsCliFor.Close
         Exit Function
         
-errAnaEsteraNoBL_e_NoIntra:
+errAnaEsteraBL_o_Intra:
         If GestioneERRORE(Err.Number, Err.Description, "AnaEsteraNoBL_e_NoIntra", False) <> "N" Then
             Resume Next
         Else

@@ -609,9 +609,9 @@ Partial Module basImportaZallaFenParc
 
                 If AnaEstera(rs_ana("CODICEANA").Value, "C") = True Then
 
-                    ' Foreign clients for which AnaEsteraNoBL_e_NoIntra returns True get no lookup
+                    ' Foreign clients for which AnaEsteraBL_o_Intra returns True get no lookup
                     ' and no row.
-                    If AnaEsteraNoBL_e_NoIntra(rs_ana("CODICEANA").Value, "C") = False Then
+                    If AnaEsteraBL_o_Intra(rs_ana("CODICEANA").Value, "C") = False Then
 
                         Dim rs_ana_cursor As ADODB.Recordset
                         SvuotaDato()
@@ -915,7 +915,7 @@ Partial Module basImportaZallaFenParc
 
                 If AnaEstera(rs_ana("CODICEANA").Value, "F") = True Then
 
-                    If AnaEsteraNoBL_e_NoIntra(rs_ana("CODICEANA").Value, "F") = False Then
+                    If AnaEsteraBL_o_Intra(rs_ana("CODICEANA").Value, "F") = False Then
 
                         Dim rs_ana_cursor As ADODB.Recordset
                         SvuotaDato()

@@ -268,11 +268,11 @@ Partial Module basImportaZallaFenParc
                 Else
 
                     'fornitore estero
-                    If AnaEsteraNoBL_e_NoIntra(rsTestata.Fields("CODICEANA").Value, "F") = False Then
+                    If AnaEsteraBL_o_Intra(rsTestata.Fields("CODICEANA").Value, "F") = False Then
                         ' The VAT number is read with the company's own code, CodAnaAzienda, not
                         ' the supplier's. These foreign-supplier rows therefore carry the
                         ' company's number in the same FR grid. This branch runs only when
-                        ' AnaEsteraNoBL_e_NoIntra returns False.
+                        ' AnaEsteraBL_o_Intra returns False.
                         cDatofiscale = PIVAAna(basModulo.CodAnaAzienda, "F")
 
                         nImponiMerce = 0
@@ -512,7 +512,7 @@ Partial Module basImportaZallaFenParc
             gridexFE = frmModello.rptcFN
             ' This is the same selection as the issued invoices. FE took the customers for which
             ' AnaEstera is False. This pass takes the foreign ones for which
-            ' AnaEsteraNoBL_e_NoIntra is False. A document passes at most one of the two tests.
+            ' AnaEsteraBL_o_Intra is False. A document passes at most one of the two tests.
             rsTestata.Open("SELECT * FROM TESTATEDOC WHERE CODICEAZ=" & basModulo.CodAnaAzienda & " AND YEAR(DATAFATTURA)=" & AnnoRifer & " AND (TIPODOC='1' OR TIPODOC='4'  OR TIPODOC='7'  OR TIPODOC='8')", basModulo.BaseMondoJalvevioParcellazione, 1, 1, -1)
             If rsTestata.EOF = False Then
                 rsTestata.MoveLast()
@@ -523,7 +523,7 @@ Partial Module basImportaZallaFenParc
             End If
             While rsTestata.EOF = False
                 If AnaEstera(rsTestata.Fields("codiceana").Value, "C") = True Then
-                    If AnaEsteraNoBL_e_NoIntra(rsTestata.Fields("codiceana").Value, "C") = False Then
+                    If AnaEsteraBL_o_Intra(rsTestata.Fields("codiceana").Value, "C") = False Then
 
                         SvuotaDato()
 
@@ -642,7 +642,7 @@ Partial Module basImportaZallaFenParc
             'SELEZIONA LE DOGANE RICEVUTE E SCARICO PER RESIDENTI
             gridexFE = frmModello.rptcSE
             ' This is the same selection as the received notes. Here only foreign suppliers for
-            ' which AnaEsteraNoBL_e_NoIntra is False are kept.
+            ' which AnaEsteraBL_o_Intra is False are kept.
             rsTestata.Open("SELECT * FROM TESTATEDOCACQ WHERE CODICEAZ=" & basModulo.CodAnaAzienda & " AND YEAR(DATAOPERAZIONE)='" & AnnoRifer & "' AND TIPODOC='N'", basModulo.BaseMondoJalvevioParcellazione, 1, 1, -1)
             If rsTestata.EOF = False Then
                 rsTestata.MoveLast()
@@ -653,7 +653,7 @@ Partial Module basImportaZallaFenParc
             End If
             While rsTestata.EOF = False
                 If AnaEstera(rsTestata.Fields("codiceana").Value, "F") = True Then
-                    If AnaEsteraNoBL_e_NoIntra(rsTestata.Fields("codiceana").Value, "F") = False Then
+                    If AnaEsteraBL_o_Intra(rsTestata.Fields("codiceana").Value, "F") = False Then
                         SvuotaDato()
                         Dim rsFornitori As New ADODB.Recordset
                         Dim rsAnaPartite As New ADODB.Recordset

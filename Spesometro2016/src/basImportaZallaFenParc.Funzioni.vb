@@ -129,14 +129,14 @@ Errore:
     End Function
 
 
-    Private Function AnaEsteraNoBL_e_NoIntra(ByVal CodiceAna As String, ByVal Tipo As String) As Boolean
+    Private Function AnaEsteraBL_o_Intra(ByVal CodiceAna As String, ByVal Tipo As String) As Boolean
 
         On Error GoTo Errore
 
         Dim RecAna As New ADODB.Recordset
         Dim RecStatiEsteri As New ADODB.Recordset
 
-        AnaEsteraNoBL_e_NoIntra = False
+        AnaEsteraBL_o_Intra = False
 
         Select Case Tipo
             Case "C"
@@ -158,10 +158,10 @@ Errore:
                     ' row.
                     If Not RecStatiEsteri.EOF Then
                         If RecStatiEsteri.Fields("BL").Value Then
-                            AnaEsteraNoBL_e_NoIntra = True
+                            AnaEsteraBL_o_Intra = True
                         End If
                         If RecStatiEsteri.Fields("IntraUE").Value Then
-                            AnaEsteraNoBL_e_NoIntra = True
+                            AnaEsteraBL_o_Intra = True
 
                         End If
                     End If
