@@ -86,7 +86,7 @@ Module basImportaAbaco
             Dim iNumBL As Integer
 
             Griglia = frmModello.rptcFA
-            ElencoQuery.Open("SELECT CodCF FROM MovIVA WHERE CODICEAZ='" & SqlTesto(CodAnaAzienda) & "' AND AnnoIVA='" & Anno & "'" & Filtro & " AND CodCF<>'' GROUP BY CodCF ORDER BY CodCF", BaseJalvevio, 1, 1)
+            ElencoQuery.Open("SELECT CodCF FROM MovIVA WHERE CODICEAZ='" & SqlTesto(CodAnaAzienda) & "' AND AnnoIVA='" & Anno & "'" & Filtro & " AND CodCF<>'' GROUP BY CodCF ORDER BY CodCF", BaseJalvevio, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
             If Not ElencoQuery.EOF Then
                 ElencoQuery.MoveLast()
                 ElencoQuery.MoveFirst()
@@ -121,7 +121,7 @@ Module basImportaAbaco
                     ImponibileNoteEmesse = 0
                     IvaNoteRicevute = 0
                     IvaNoteEmesse = 0
-                    MovimentoQuery.Open("SELECT * FROM MovIVA WHERE CODICEAZ='" & SqlTesto(CodAnaAzienda) & "' AND AnnoIVA='" & Anno & "'" & Filtro & " AND CodCF='" & SqlTesto(ElencoQuery.Fields("CodCF").Value) & "' AND IntraUE=0", BaseJalvevio, 1, 1)
+                    MovimentoQuery.Open("SELECT * FROM MovIVA WHERE CODICEAZ='" & SqlTesto(CodAnaAzienda) & "' AND AnnoIVA='" & Anno & "'" & Filtro & " AND CodCF='" & SqlTesto(ElencoQuery.Fields("CodCF").Value) & "' AND IntraUE=0", BaseJalvevio, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
                     ' This first pass only decides whether the party has at least one line whose
                     ' VAT code is not typed "Escluso". A party with none gets no row at all.
                     ' MoveFirst then rewinds the same recordset for the summing pass.
@@ -142,7 +142,7 @@ Module basImportaAbaco
                             ' passive side and received notes (AQ with SNC) on the active side,
                             ' matching how the totals are paired below. Every header of the party
                             ' is counted, whether or not its lines pass CodiceIVADaconsiderare.
-                            TestataQuery.Open("SELECT * FROM MovIVA WHERE CODICEAZ='" & SqlTesto(CodAnaAzienda) & "' AND AnnoIVA='" & Anno & "'" & Filtro & " AND CodCF='" & SqlTesto(ElencoQuery.Fields("CodCF").Value) & "' AND IntraUE=0  AND NRigo=1", BaseJalvevio, 1, 1)
+                            TestataQuery.Open("SELECT * FROM MovIVA WHERE CODICEAZ='" & SqlTesto(CodAnaAzienda) & "' AND AnnoIVA='" & Anno & "'" & Filtro & " AND CodCF='" & SqlTesto(ElencoQuery.Fields("CodCF").Value) & "' AND IntraUE=0  AND NRigo=1", BaseJalvevio, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
                             Do While Not TestataQuery.EOF
                                 If TestataQuery.Fields("TipoRegistro").Value = "VE" Then
                                     If TestataQuery.Fields("SNC").Value = False Then
@@ -253,7 +253,7 @@ Module basImportaAbaco
             Griglia = frmModello.rptcSA
             ' Parties come from the receipts table, grouped so each tax code appears once. The
             ' condition CodiceFiscale<>'' also drops NULL codes.
-            ElencoQuery.Open("SELECT CodiceFiscale FROM CorrispettiviGest3000 WHERE CODICEAZ='" & SqlTesto(CodAnaAzienda) & "' AND AnnoIVA='" & Anno & "' AND CodiceFiscale<>'' GROUP BY CodiceFiscale ORDER BY CodiceFiscale", BaseJalvevio, 1, 1)
+            ElencoQuery.Open("SELECT CodiceFiscale FROM CorrispettiviGest3000 WHERE CODICEAZ='" & SqlTesto(CodAnaAzienda) & "' AND AnnoIVA='" & Anno & "' AND CodiceFiscale<>'' GROUP BY CodiceFiscale ORDER BY CodiceFiscale", BaseJalvevio, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
             If Not ElencoQuery.EOF Then
                 ElencoQuery.MoveLast()
                 ElencoQuery.MoveFirst()
@@ -265,7 +265,7 @@ Module basImportaAbaco
                 ImportoSA = 0
                 ' Only receipts with Importo of at least 3600 are counted. A party whose receipts
                 ' are all below that still gets a row, with 0 operations and amount 0.
-                MovimentoQuery.Open("SELECT * FROM CorrispettiviGest3000 WHERE CODICEAZ='" & SqlTesto(CodAnaAzienda) & "' AND AnnoIVA='" & Anno & "' AND CodiceFiscale='" & SqlTesto(ElencoQuery.Fields("CodiceFiscale").Value) & "' AND Importo>=3600", BaseJalvevio, 1, 1)
+                MovimentoQuery.Open("SELECT * FROM CorrispettiviGest3000 WHERE CODICEAZ='" & SqlTesto(CodAnaAzienda) & "' AND AnnoIVA='" & Anno & "' AND CodiceFiscale='" & SqlTesto(ElencoQuery.Fields("CodiceFiscale").Value) & "' AND Importo>=3600", BaseJalvevio, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
                 Do While Not MovimentoQuery.EOF
                     NOperazioniSA += 1
                     ImportoSA += CDbl(MovimentoQuery.Fields("Importo").Value)
@@ -289,7 +289,7 @@ Module basImportaAbaco
 
             Griglia = frmModello.rptcBL
             ' Same party list as FA, read again. Each section makes its own pass over it.
-            ElencoQuery.Open("SELECT CodCF FROM MovIVA WHERE CODICEAZ='" & SqlTesto(CodAnaAzienda) & "' AND AnnoIVA='" & Anno & "'" & Filtro & " AND CodCF<>'' GROUP BY CodCF ORDER BY CodCF", BaseJalvevio, 1, 1)
+            ElencoQuery.Open("SELECT CodCF FROM MovIVA WHERE CODICEAZ='" & SqlTesto(CodAnaAzienda) & "' AND AnnoIVA='" & Anno & "'" & Filtro & " AND CodCF<>'' GROUP BY CodCF ORDER BY CodCF", BaseJalvevio, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
             If Not ElencoQuery.EOF Then
                 ElencoQuery.MoveLast()
                 ElencoQuery.MoveFirst()
@@ -304,7 +304,7 @@ Module basImportaAbaco
                     If Not AnaEsteraBL_o_Intra(ElencoQuery.Fields("CodCF").Value) Then
                         SvuotaDato()
                         AnagraficaQuery = New ADODB.Recordset
-                        AnagraficaQuery.Open("SELECT * FROM Anagrafiche WHERE CodiceAna='" & SqlTesto(ElencoQuery.Fields("CodCF").Value) & "'", BaseJalvevio, 1, 1)
+                        AnagraficaQuery.Open("SELECT * FROM Anagrafiche WHERE CodiceAna='" & SqlTesto(ElencoQuery.Fields("CodCF").Value) & "'", BaseJalvevio, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
                         If Not AnagraficaQuery.EOF Then
                             ' Persona = 1 fills columns 1 to 6 from AnaPerFis. Any other value
                             ' fills columns 7 to 10 from the party record. A person with an empty
@@ -313,7 +313,7 @@ Module basImportaAbaco
                                 If Not IsDBNull(AnagraficaQuery.Fields("CodicePF").Value) Then
                                     If Trim(AnagraficaQuery.Fields("CodicePF").Value) <> "" Then
                                         PersonaFisicaQuery = New ADODB.Recordset
-                                        PersonaFisicaQuery.Open("SELECT * FROM AnaPerFis WHERE CodiceAna='" & SqlTesto(AnagraficaQuery.Fields("CodicePF").Value) & "'", BaseJalvevio, 1, 1)
+                                        PersonaFisicaQuery.Open("SELECT * FROM AnaPerFis WHERE CodiceAna='" & SqlTesto(AnagraficaQuery.Fields("CodicePF").Value) & "'", BaseJalvevio, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
                                         If Not PersonaFisicaQuery.EOF Then
                                             If Not IsDBNull(PersonaFisicaQuery.Fields("Cognome").Value) Then
                                                 Dato(1) = VBL(PersonaFisicaQuery.Fields("Cognome").Value, 24)
@@ -377,7 +377,7 @@ Module basImportaAbaco
                         IvaNoteEmesseBL = 0
                         ' Same query as in the FA pass. Rows with IntraUE set are excluded from
                         ' both the check and the totals.
-                        MovimentoQuery.Open("SELECT * FROM MovIVA WHERE CODICEAZ='" & SqlTesto(CodAnaAzienda) & "' AND AnnoIVA='" & Anno & "'" & Filtro & " AND CodCF='" & SqlTesto(ElencoQuery.Fields("CodCF").Value) & "' AND IntraUE=0", BaseJalvevio, 1, 1)
+                        MovimentoQuery.Open("SELECT * FROM MovIVA WHERE CODICEAZ='" & SqlTesto(CodAnaAzienda) & "' AND AnnoIVA='" & Anno & "'" & Filtro & " AND CodCF='" & SqlTesto(ElencoQuery.Fields("CodCF").Value) & "' AND IntraUE=0", BaseJalvevio, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
                         DaConsiderareBL = False
                         Do While Not MovimentoQuery.EOF
                             If CodiceIVADaconsiderare(MovimentoQuery.Fields("CodiceIVA").Value) Then
@@ -388,7 +388,7 @@ Module basImportaAbaco
                         MovimentoQuery.MoveFirst()
                         If DaConsiderareBL Then
                             If Not MovimentoQuery.EOF Then
-                                TestataQuery.Open("SELECT * FROM MovIVA WHERE CODICEAZ='" & SqlTesto(CodAnaAzienda) & "' AND AnnoIVA='" & Anno & "'" & Filtro & " AND CodCF='" & SqlTesto(ElencoQuery.Fields("CodCF").Value) & "' AND IntraUE=0  AND NRigo=1", BaseJalvevio, 1, 1)
+                                TestataQuery.Open("SELECT * FROM MovIVA WHERE CODICEAZ='" & SqlTesto(CodAnaAzienda) & "' AND AnnoIVA='" & Anno & "'" & Filtro & " AND CodCF='" & SqlTesto(ElencoQuery.Fields("CodCF").Value) & "' AND IntraUE=0  AND NRigo=1", BaseJalvevio, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
                                 ' Column 14 becomes "X" as soon as any purchase header exists.
                                 ' Column 13 is rewritten by every sales header, so only the last
                                 ' one read decides it, and this query has no ORDER BY.
@@ -548,7 +548,7 @@ errImportaAggregati:
             NRegistri = 0
             ' Registers are read as numbers 1 to this count. A null count leaves NRegistri at 0,
             ' and the loop below does not run.
-            AziendaQuery.Open("SELECT NRegistriIVAVendite FROM Aziende WHERE CODICEAZ='" & SqlTesto(CodAnaAzienda) & "'", BaseJalvevio, 1, 1)
+            AziendaQuery.Open("SELECT NRegistriIVAVendite FROM Aziende WHERE CODICEAZ='" & SqlTesto(CodAnaAzienda) & "'", BaseJalvevio, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
             If Not IsDBNull(AziendaQuery.Fields("NRegistriIVAVendite").Value) Then
                 NRegistri = AziendaQuery.Fields("NRegistriIVAVendite").Value
             End If
@@ -564,7 +564,7 @@ errImportaAggregati:
             For NRegistroFE = 1 To NRegistri
                 ' Only header rows (NRigo=1) are listed, one per document, in protocol order. The
                 ' amounts come from the separate line query below.
-                MovimentoQuery.Open("SELECT * FROM MovIVA WHERE CODICEAZ='" & SqlTesto(CodAnaAzienda) & "' AND AnnoIVA='" & Anno & "' AND TipoRegistro='" & TipoRegistro & "' AND NRegistro=" & NRegistroFE & "" & Filtro & " AND NRigo=1 ORDER BY NProtocollo", BaseJalvevio, 1, 1)
+                MovimentoQuery.Open("SELECT * FROM MovIVA WHERE CODICEAZ='" & SqlTesto(CodAnaAzienda) & "' AND AnnoIVA='" & Anno & "' AND TipoRegistro='" & TipoRegistro & "' AND NRegistro=" & NRegistroFE & "" & Filtro & " AND NRigo=1 ORDER BY NProtocollo", BaseJalvevio, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
                 If Not MovimentoQuery.EOF Then
                     MovimentoQuery.MoveLast()
                     MovimentoQuery.MoveFirst()
@@ -584,7 +584,7 @@ errImportaAggregati:
                         ' Lines are fetched by Anno and NTestata, not AnnoIVA, and include the
                         ' header row itself. Each line is rounded with CLng before being added,
                         ' unlike the aggregated import.
-                        RigheQuery.Open("SELECT Imponibile, Imposta, CodiceIVA  FROM MovIVA WHERE CODICEAZ='" & SqlTesto(CodAnaAzienda) & "' AND Anno='" & SqlTesto(MovimentoQuery.Fields("Anno").Value) & "' AND NTestata=" & MovimentoQuery.Fields("Ntestata").Value & "", BaseJalvevio, 1, 1)
+                        RigheQuery.Open("SELECT Imponibile, Imposta, CodiceIVA  FROM MovIVA WHERE CODICEAZ='" & SqlTesto(CodAnaAzienda) & "' AND Anno='" & SqlTesto(MovimentoQuery.Fields("Anno").Value) & "' AND NTestata=" & MovimentoQuery.Fields("Ntestata").Value & "", BaseJalvevio, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
                         Do While Not RigheQuery.EOF
                             If CodiceIVADaconsiderare(RigheQuery.Fields("CodiceIVA").Value) Then
                                 ImponibileFE = ImponibileFE + CLng(RigheQuery.Fields("Imponibile").Value)
@@ -631,7 +631,7 @@ errImportaAggregati:
             frmModello.CalcolaTotali(Griglia)
 
             NRegistri = 0
-            AziendaQuery.Open("SELECT NRegistriIVAAcquisti FROM Aziende WHERE CODICEAZ='" & SqlTesto(CodAnaAzienda) & "'", BaseJalvevio, 1, 1)
+            AziendaQuery.Open("SELECT NRegistriIVAAcquisti FROM Aziende WHERE CODICEAZ='" & SqlTesto(CodAnaAzienda) & "'", BaseJalvevio, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
             If Not IsDBNull(AziendaQuery.Fields("NRegistriIVAAcquisti").Value) Then
                 NRegistri = AziendaQuery.Fields("NRegistriIVAAcquisti").Value
             End If
@@ -647,7 +647,7 @@ errImportaAggregati:
             Dim ImpostaAutofattura As Long
             Dim PIVAAzienda As String
             For NRegistroFR = 1 To NRegistri
-                MovimentoQuery.Open("SELECT * FROM MovIVA WHERE CODICEAZ='" & SqlTesto(CodAnaAzienda) & "' AND AnnoIVA='" & Anno & "' AND TipoRegistro='" & TipoRegistro & "' AND NRegistro=" & NRegistroFR & "" & Filtro & " AND NRigo=1 ORDER BY NProtocollo", BaseJalvevio, 1, 1)
+                MovimentoQuery.Open("SELECT * FROM MovIVA WHERE CODICEAZ='" & SqlTesto(CodAnaAzienda) & "' AND AnnoIVA='" & Anno & "' AND TipoRegistro='" & TipoRegistro & "' AND NRegistro=" & NRegistroFR & "" & Filtro & " AND NRigo=1 ORDER BY NProtocollo", BaseJalvevio, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
                 If Not MovimentoQuery.EOF Then
                     MovimentoQuery.MoveLast()
                     MovimentoQuery.MoveFirst()
@@ -661,7 +661,7 @@ errImportaAggregati:
                         PIVAFR = PIVAAna(MovimentoQuery.Fields("CodCF").Value)
                         ImponibileFR = 0
                         ImpostaFR = 0
-                        RigheQuery.Open("SELECT Imponibile, Imposta, CodiceIVA  FROM MovIVA WHERE CODICEAZ='" & SqlTesto(CodAnaAzienda) & "' AND Anno='" & SqlTesto(MovimentoQuery.Fields("Anno").Value) & "' AND NTestata=" & MovimentoQuery.Fields("Ntestata").Value & "", BaseJalvevio, 1, 1)
+                        RigheQuery.Open("SELECT Imponibile, Imposta, CodiceIVA  FROM MovIVA WHERE CODICEAZ='" & SqlTesto(CodAnaAzienda) & "' AND Anno='" & SqlTesto(MovimentoQuery.Fields("Anno").Value) & "' AND NTestata=" & MovimentoQuery.Fields("Ntestata").Value & "", BaseJalvevio, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
                         Do While Not RigheQuery.EOF
                             If CodiceIVADaconsiderare(RigheQuery.Fields("CodiceIVA").Value) Then
                                 ImponibileFR = ImponibileFR + CLng(RigheQuery.Fields("Imponibile").Value)
@@ -701,7 +701,7 @@ errImportaAggregati:
                                 PIVAAzienda = PIVAAna(CodAnaAzienda)
                                 ImponibileAutofattura = 0
                                 ImpostaAutofattura = 0
-                                RigheQuery.Open("SELECT Imponibile, Imposta, CodiceIVA FROM MovIVA WHERE CODICEAZ='" & SqlTesto(CodAnaAzienda) & "' AND Anno='" & SqlTesto(MovimentoQuery.Fields("Anno").Value) & "' AND NTestata=" & MovimentoQuery.Fields("Ntestata").Value & "", BaseJalvevio, 1, 1)
+                                RigheQuery.Open("SELECT Imponibile, Imposta, CodiceIVA FROM MovIVA WHERE CODICEAZ='" & SqlTesto(CodAnaAzienda) & "' AND Anno='" & SqlTesto(MovimentoQuery.Fields("Anno").Value) & "' AND NTestata=" & MovimentoQuery.Fields("Ntestata").Value & "", BaseJalvevio, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
                                 Do While Not RigheQuery.EOF
                                     If CodiceIVADaconsiderare(RigheQuery.Fields("CodiceIVA").Value) Then
                                         ImponibileAutofattura = ImponibileAutofattura + CLng(RigheQuery.Fields("Imponibile").Value)
@@ -746,7 +746,7 @@ errImportaAggregati:
             frmModello.CalcolaTotali(Griglia)
 
             NRegistri = 0
-            AziendaQuery.Open("SELECT NRegistriIVAVendite FROM Aziende WHERE CODICEAZ='" & SqlTesto(CodAnaAzienda) & "'", BaseJalvevio, 1, 1)
+            AziendaQuery.Open("SELECT NRegistriIVAVendite FROM Aziende WHERE CODICEAZ='" & SqlTesto(CodAnaAzienda) & "'", BaseJalvevio, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
             If Not IsDBNull(AziendaQuery.Fields("NRegistriIVAVendite").Value) Then
                 NRegistri = AziendaQuery.Fields("NRegistriIVAVendite").Value
             End If
@@ -762,7 +762,7 @@ errImportaAggregati:
             Dim ImpostaNE As Long
             Dim PIVANE As String
             For NRegistroNE = 1 To NRegistri
-                MovimentoQuery.Open("SELECT * FROM MovIVA WHERE CODICEAZ='" & SqlTesto(CodAnaAzienda) & "' AND AnnoIVA='" & Anno & "' AND TipoRegistro='" & TipoRegistro & "' AND NRegistro=" & NRegistroNE & "" & Filtro & " AND NRigo=1 ORDER BY NProtocollo", BaseJalvevio, 1, 1)
+                MovimentoQuery.Open("SELECT * FROM MovIVA WHERE CODICEAZ='" & SqlTesto(CodAnaAzienda) & "' AND AnnoIVA='" & Anno & "' AND TipoRegistro='" & TipoRegistro & "' AND NRegistro=" & NRegistroNE & "" & Filtro & " AND NRigo=1 ORDER BY NProtocollo", BaseJalvevio, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
                 If Not MovimentoQuery.EOF Then
                     MovimentoQuery.MoveLast()
                     MovimentoQuery.MoveFirst()
@@ -781,7 +781,7 @@ errImportaAggregati:
                         End If
                         ImponibileNE = 0
                         ImpostaNE = 0
-                        RigheQuery.Open("SELECT Imponibile, Imposta, CodiceIVA  FROM MovIVA WHERE CODICEAZ='" & SqlTesto(CodAnaAzienda) & "' AND Anno='" & SqlTesto(MovimentoQuery.Fields("Anno").Value) & "' AND NTestata=" & MovimentoQuery.Fields("Ntestata").Value & "", BaseJalvevio, 1, 1)
+                        RigheQuery.Open("SELECT Imponibile, Imposta, CodiceIVA  FROM MovIVA WHERE CODICEAZ='" & SqlTesto(CodAnaAzienda) & "' AND Anno='" & SqlTesto(MovimentoQuery.Fields("Anno").Value) & "' AND NTestata=" & MovimentoQuery.Fields("Ntestata").Value & "", BaseJalvevio, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
                         Do While Not RigheQuery.EOF
                             If CodiceIVADaconsiderare(RigheQuery.Fields("CodiceIVA").Value) Then
                                 ImponibileNE = ImponibileNE + CLng(RigheQuery.Fields("Imponibile").Value)
@@ -818,7 +818,7 @@ errImportaAggregati:
             frmModello.CalcolaTotali(Griglia)
 
             NRegistri = 0
-            AziendaQuery.Open("SELECT NRegistriIVAAcquisti FROM Aziende WHERE CODICEAZ='" & SqlTesto(CodAnaAzienda) & "'", BaseJalvevio, 1, 1)
+            AziendaQuery.Open("SELECT NRegistriIVAAcquisti FROM Aziende WHERE CODICEAZ='" & SqlTesto(CodAnaAzienda) & "'", BaseJalvevio, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
             If Not IsDBNull(AziendaQuery.Fields("NRegistriIVAAcquisti").Value) Then
                 NRegistri = AziendaQuery.Fields("NRegistriIVAAcquisti").Value
             End If
@@ -831,7 +831,7 @@ errImportaAggregati:
             Dim ImpostaNR As Long
             Dim PIVANR As String
             For NRegistroNR = 1 To NRegistri
-                MovimentoQuery.Open("SELECT * FROM MovIVA WHERE CODICEAZ='" & SqlTesto(CodAnaAzienda) & "' AND AnnoIVA='" & Anno & "' AND TipoRegistro='" & TipoRegistro & "' AND NRegistro=" & NRegistroNR & "" & Filtro & " AND NRigo=1 ORDER BY NProtocollo", BaseJalvevio, 1, 1)
+                MovimentoQuery.Open("SELECT * FROM MovIVA WHERE CODICEAZ='" & SqlTesto(CodAnaAzienda) & "' AND AnnoIVA='" & Anno & "' AND TipoRegistro='" & TipoRegistro & "' AND NRegistro=" & NRegistroNR & "" & Filtro & " AND NRigo=1 ORDER BY NProtocollo", BaseJalvevio, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
                 If Not MovimentoQuery.EOF Then
                     MovimentoQuery.MoveLast()
                     MovimentoQuery.MoveFirst()
@@ -844,7 +844,7 @@ errImportaAggregati:
                         PIVANR = PIVAAna(MovimentoQuery.Fields("CodCF").Value)
                         ImponibileNR = 0
                         ImpostaNR = 0
-                        RigheQuery.Open("SELECT Imponibile, Imposta, CodiceIVA  FROM MovIVA WHERE CODICEAZ='" & SqlTesto(CodAnaAzienda) & "' AND Anno='" & SqlTesto(MovimentoQuery.Fields("Anno").Value) & "' AND NTestata=" & MovimentoQuery.Fields("Ntestata").Value & "", BaseJalvevio, 1, 1)
+                        RigheQuery.Open("SELECT Imponibile, Imposta, CodiceIVA  FROM MovIVA WHERE CODICEAZ='" & SqlTesto(CodAnaAzienda) & "' AND Anno='" & SqlTesto(MovimentoQuery.Fields("Anno").Value) & "' AND NTestata=" & MovimentoQuery.Fields("Ntestata").Value & "", BaseJalvevio, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
                         Do While Not RigheQuery.EOF
                             If CodiceIVADaconsiderare(RigheQuery.Fields("CodiceIVA").Value) Then
                                 ImponibileNR = ImponibileNR + CLng(RigheQuery.Fields("Imponibile").Value)
@@ -877,7 +877,7 @@ errImportaAggregati:
             frmModello.CalcolaTotali(Griglia)
 
             NRegistri = 0
-            AziendaQuery.Open("SELECT NRegistriIVACorrispettivi FROM Aziende WHERE CODICEAZ='" & SqlTesto(CodAnaAzienda) & "'", BaseJalvevio, 1, 1)
+            AziendaQuery.Open("SELECT NRegistriIVACorrispettivi FROM Aziende WHERE CODICEAZ='" & SqlTesto(CodAnaAzienda) & "'", BaseJalvevio, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
             If Not IsDBNull(AziendaQuery.Fields("NRegistriIVACorrispettivi").Value) Then
                 NRegistri = AziendaQuery.Fields("NRegistriIVACorrispettivi").Value
             End If
@@ -891,7 +891,7 @@ errImportaAggregati:
                 ' Each receipt of at least 3600 becomes its own row, in operation-date order.
                 ' Unlike SA nothing is grouped, and receipts without a tax code are included and
                 ' logged.
-                MovimentoQuery.Open("SELECT * FROM CorrispettiviGest3000 WHERE CODICEAZ='" & SqlTesto(CodAnaAzienda) & "' AND AnnoIVA='" & Anno & "' AND Importo>=3600 ORDER BY DataOp", BaseJalvevio, 1, 1)
+                MovimentoQuery.Open("SELECT * FROM CorrispettiviGest3000 WHERE CODICEAZ='" & SqlTesto(CodAnaAzienda) & "' AND AnnoIVA='" & Anno & "' AND Importo>=3600 ORDER BY DataOp", BaseJalvevio, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
                 If Not MovimentoQuery.EOF Then
                     MovimentoQuery.MoveLast()
                     MovimentoQuery.MoveFirst()
@@ -930,7 +930,7 @@ errImportaAggregati:
             frmModello.CalcolaTotali(Griglia)
 
             NRegistri = 0
-            AziendaQuery.Open("SELECT NRegistriIVAVendite FROM Aziende WHERE CODICEAZ='" & SqlTesto(CodAnaAzienda) & "'", BaseJalvevio, 1, 1)
+            AziendaQuery.Open("SELECT NRegistriIVAVendite FROM Aziende WHERE CODICEAZ='" & SqlTesto(CodAnaAzienda) & "'", BaseJalvevio, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
             If Not IsDBNull(AziendaQuery.Fields("NRegistriIVAVendite").Value) Then
                 NRegistri = AziendaQuery.Fields("NRegistriIVAVendite").Value
             End If
@@ -950,7 +950,7 @@ errImportaAggregati:
             Dim PersonaFisicaFN As ADODB.Recordset
             Dim iFN As Integer
             For NRegistroFN = 1 To NRegistri
-                MovimentoQuery.Open("SELECT * FROM MovIVA WHERE CODICEAZ='" & SqlTesto(CodAnaAzienda) & "' AND AnnoIVA='" & Anno & "' AND TipoRegistro='" & TipoRegistro & "' AND NRegistro=" & NRegistroFN & "" & Filtro & " AND NRigo=1 ORDER BY NProtocollo", BaseJalvevio, 1, 1)
+                MovimentoQuery.Open("SELECT * FROM MovIVA WHERE CODICEAZ='" & SqlTesto(CodAnaAzienda) & "' AND AnnoIVA='" & Anno & "' AND TipoRegistro='" & TipoRegistro & "' AND NRegistro=" & NRegistroFN & "" & Filtro & " AND NRigo=1 ORDER BY NProtocollo", BaseJalvevio, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
                 If Not MovimentoQuery.EOF Then
                     MovimentoQuery.MoveLast()
                     MovimentoQuery.MoveFirst()
@@ -964,7 +964,7 @@ errImportaAggregati:
                             SvuotaDato()
                             AnagraficaFN = New ADODB.Recordset
                             StatoFN = New ADODB.Recordset
-                            AnagraficaFN.Open("SELECT * FROM Anagrafiche WHERE CodiceAna='" & SqlTesto(MovimentoQuery.Fields("CodCF").Value) & "'", BaseJalvevio, 1, 1)
+                            AnagraficaFN.Open("SELECT * FROM Anagrafiche WHERE CodiceAna='" & SqlTesto(MovimentoQuery.Fields("CodCF").Value) & "'", BaseJalvevio, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
                             If Not AnagraficaFN.EOF Then
                                 PIVAFN = PIVAAna(MovimentoQuery.Fields("CodCF").Value)
                                 CFFN = ""
@@ -973,7 +973,7 @@ errImportaAggregati:
                                 End If
                                 ImponibileFN = 0
                                 ImpostaFN = 0
-                                RigheQuery.Open("SELECT Imponibile, Imposta, CodiceIVA FROM MovIVA WHERE CODICEAZ='" & SqlTesto(CodAnaAzienda) & "' AND Anno='" & SqlTesto(MovimentoQuery.Fields("Anno").Value) & "' AND NTestata=" & MovimentoQuery.Fields("Ntestata").Value & "", BaseJalvevio, 1, 1)
+                                RigheQuery.Open("SELECT Imponibile, Imposta, CodiceIVA FROM MovIVA WHERE CODICEAZ='" & SqlTesto(CodAnaAzienda) & "' AND Anno='" & SqlTesto(MovimentoQuery.Fields("Anno").Value) & "' AND NTestata=" & MovimentoQuery.Fields("Ntestata").Value & "", BaseJalvevio, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
                                 Do While Not RigheQuery.EOF
                                     If CodiceIVADaconsiderare(RigheQuery.Fields("CodiceIVA").Value) Then
                                         ImponibileFN = ImponibileFN + CLng(RigheQuery.Fields("Imponibile").Value)
@@ -986,7 +986,7 @@ errImportaAggregati:
                                     If Not IsDBNull(AnagraficaFN.Fields("CodicePF").Value) Then
                                         If Trim(AnagraficaFN.Fields("CodicePF").Value) <> "" Then
                                             PersonaFisicaFN = New ADODB.Recordset
-                                            PersonaFisicaFN.Open("SELECT * FROM AnaPerFis WHERE CodiceAna='" & SqlTesto(AnagraficaFN.Fields("CodicePF").Value) & "'", BaseJalvevio, 1, 1)
+                                            PersonaFisicaFN.Open("SELECT * FROM AnaPerFis WHERE CodiceAna='" & SqlTesto(AnagraficaFN.Fields("CodicePF").Value) & "'", BaseJalvevio, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
                                             If Not PersonaFisicaFN.EOF Then
                                                 If Not IsDBNull(PersonaFisicaFN.Fields("Cognome").Value) Then
                                                     Dato(1) = VBL(PersonaFisicaFN.Fields("Cognome").Value, 24)
@@ -1061,7 +1061,7 @@ errImportaAggregati:
             frmModello.CalcolaTotali(Griglia)
 
             NRegistri = 0
-            AziendaQuery.Open("SELECT NRegistriIVAAcquisti FROM Aziende WHERE CODICEAZ='" & SqlTesto(CodAnaAzienda) & "'", BaseJalvevio, 1, 1)
+            AziendaQuery.Open("SELECT NRegistriIVAAcquisti FROM Aziende WHERE CODICEAZ='" & SqlTesto(CodAnaAzienda) & "'", BaseJalvevio, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
             If Not IsDBNull(AziendaQuery.Fields("NRegistriIVAAcquisti").Value) Then
                 NRegistri = AziendaQuery.Fields("NRegistriIVAAcquisti").Value
             End If
@@ -1079,7 +1079,7 @@ errImportaAggregati:
             Dim PersonaFisicaSE As ADODB.Recordset
             Dim iSE As Integer
             For NRegistroSE = 1 To NRegistri
-                MovimentoQuery.Open("SELECT * FROM MovIVA WHERE CODICEAZ='" & SqlTesto(CodAnaAzienda) & "' AND AnnoIVA='" & Anno & "' AND TipoRegistro='" & TipoRegistro & "' AND NRegistro=" & NRegistroSE & "" & Filtro & " AND NRigo=1 ORDER BY NProtocollo", BaseJalvevio, 1, 1)
+                MovimentoQuery.Open("SELECT * FROM MovIVA WHERE CODICEAZ='" & SqlTesto(CodAnaAzienda) & "' AND AnnoIVA='" & Anno & "' AND TipoRegistro='" & TipoRegistro & "' AND NRegistro=" & NRegistroSE & "" & Filtro & " AND NRigo=1 ORDER BY NProtocollo", BaseJalvevio, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
                 If Not MovimentoQuery.EOF Then
                     MovimentoQuery.MoveLast()
                     MovimentoQuery.MoveFirst()
@@ -1092,7 +1092,7 @@ errImportaAggregati:
                             SvuotaDato()
                             AnagraficaSE = New ADODB.Recordset
                             StatoSE = New ADODB.Recordset
-                            AnagraficaSE.Open("SELECT * FROM Anagrafiche WHERE CodiceAna='" & SqlTesto(MovimentoQuery.Fields("CodCF").Value) & "'", BaseJalvevio, 1, 1)
+                            AnagraficaSE.Open("SELECT * FROM Anagrafiche WHERE CodiceAna='" & SqlTesto(MovimentoQuery.Fields("CodCF").Value) & "'", BaseJalvevio, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
                             If Not AnagraficaSE.EOF Then
                                 PIVASE = PIVAAna(MovimentoQuery.Fields("CodCF").Value)
                                 CFSE = ""
@@ -1101,7 +1101,7 @@ errImportaAggregati:
                                 End If
                                 ImponibileSE = 0
                                 ImpostaSE = 0
-                                RigheQuery.Open("SELECT Imponibile, Imposta, CodiceIVA FROM MovIVA WHERE CODICEAZ='" & SqlTesto(CodAnaAzienda) & "' AND Anno='" & SqlTesto(MovimentoQuery.Fields("Anno").Value) & "' AND NTestata=" & MovimentoQuery.Fields("Ntestata").Value & "", BaseJalvevio, 1, 1)
+                                RigheQuery.Open("SELECT Imponibile, Imposta, CodiceIVA FROM MovIVA WHERE CODICEAZ='" & SqlTesto(CodAnaAzienda) & "' AND Anno='" & SqlTesto(MovimentoQuery.Fields("Anno").Value) & "' AND NTestata=" & MovimentoQuery.Fields("Ntestata").Value & "", BaseJalvevio, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
                                 Do While Not RigheQuery.EOF
                                     If CodiceIVADaconsiderare(RigheQuery.Fields("CodiceIVA").Value) Then
                                         ImponibileSE = ImponibileSE + CLng(RigheQuery.Fields("Imponibile").Value)
@@ -1114,7 +1114,7 @@ errImportaAggregati:
                                     If Not IsDBNull(AnagraficaSE.Fields("CodicePF").Value) Then
                                         If Trim(AnagraficaSE.Fields("CodicePF").Value) <> "" Then
                                             PersonaFisicaSE = New ADODB.Recordset
-                                            PersonaFisicaSE.Open("SELECT * FROM AnaPerFis WHERE CodiceAna='" & SqlTesto(AnagraficaSE.Fields("CodicePF").Value) & "'", BaseJalvevio, 1, 1)
+                                            PersonaFisicaSE.Open("SELECT * FROM AnaPerFis WHERE CodiceAna='" & SqlTesto(AnagraficaSE.Fields("CodicePF").Value) & "'", BaseJalvevio, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
                                             If Not PersonaFisicaSE.EOF Then
                                                 If Not IsDBNull(PersonaFisicaSE.Fields("Cognome").Value) Then
                                                     Dato(1) = VBL(PersonaFisicaSE.Fields("Cognome").Value, 24)
@@ -1229,7 +1229,7 @@ errImportaDettagliato:
         Dim AnaQuery As ADODB.Recordset
         AnaQuery = New ADODB.Recordset
         PIVAAna = ""
-        AnaQuery.Open("SELECT PartitaIVA FROM Anagrafiche WHERE CodiceAna='" & SqlTesto(CodiceAna) & "'", BaseJalvevio, 1, 1)
+        AnaQuery.Open("SELECT PartitaIVA FROM Anagrafiche WHERE CodiceAna='" & SqlTesto(CodiceAna) & "'", BaseJalvevio, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
         If Not AnaQuery.EOF Then
             If IsDBNull(AnaQuery.Fields("PartitaIVA").Value) = False Then PIVAAna = AnaQuery.Fields("PartitaIVA").Value
         End If
@@ -1247,7 +1247,7 @@ errPIVAAna:
         Dim AnaQuery As ADODB.Recordset
         AnaQuery = New ADODB.Recordset
         CFAAna = ""
-        AnaQuery.Open("SELECT CodiceFiscale FROM Anagrafiche WHERE CodiceAna='" & SqlTesto(CodiceAna) & "'", BaseJalvevio, 1, 1)
+        AnaQuery.Open("SELECT CodiceFiscale FROM Anagrafiche WHERE CodiceAna='" & SqlTesto(CodiceAna) & "'", BaseJalvevio, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
         If Not AnaQuery.EOF Then
             If IsDBNull(AnaQuery.Fields("CodiceFiscale").Value) = False Then CFAAna = AnaQuery.Fields("CodiceFiscale").Value
         End If
@@ -1266,7 +1266,7 @@ errCFAAna:
         Dim AnaQuery As ADODB.Recordset
         AnaQuery = New ADODB.Recordset
         AnaEstera = False
-        AnaQuery.Open("SELECT IDStato FROM Anagrafiche WHERE CodiceAna='" & SqlTesto(CodiceAna) & "'", BaseJalvevio, 1, 1)
+        AnaQuery.Open("SELECT IDStato FROM Anagrafiche WHERE CodiceAna='" & SqlTesto(CodiceAna) & "'", BaseJalvevio, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
         If Not AnaQuery.EOF Then
             If IsDBNull(AnaQuery.Fields("IDStato").Value) = False Then
                 If AnaQuery.Fields("IDStato").Value <> 0 Then
@@ -1291,11 +1291,11 @@ errAnaEstera:
         AnaQuery = New ADODB.Recordset
         StatiQuery = New ADODB.Recordset
         AnaEsteraBL_o_Intra = False
-        AnaQuery.Open("SELECT IDStato FROM Anagrafiche WHERE CodiceAna='" & SqlTesto(CodiceAna) & "'", BaseJalvevio, 1, 1)
+        AnaQuery.Open("SELECT IDStato FROM Anagrafiche WHERE CodiceAna='" & SqlTesto(CodiceAna) & "'", BaseJalvevio, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
         If Not AnaQuery.EOF Then
             If IsDBNull(AnaQuery.Fields("IDStato").Value) = False Then
                 If AnaQuery.Fields("IDStato").Value <> 0 Then
-                    StatiQuery.Open("SELECT * FROM StatiEsteri WHERE ID=" & AnaQuery.Fields("IDStato").Value & "", BaseJalvevio, 1, 1)
+                    StatiQuery.Open("SELECT * FROM StatiEsteri WHERE ID=" & AnaQuery.Fields("IDStato").Value & "", BaseJalvevio, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
                     If Not StatiQuery.EOF Then
                         If StatiQuery.Fields("BL").Value Then
                             AnaEsteraBL_o_Intra = True
@@ -1323,7 +1323,7 @@ errAnaEsteraBL_o_Intra:
         Dim StatiQuery As ADODB.Recordset
         StatiQuery = New ADODB.Recordset
         CodiceStato_da_IDStato = "000"
-        StatiQuery.Open("SELECT CodiceStato FROM StatiEsteri WHERE ID=" & IDStato & "", BaseJalvevio, 1, 1)
+        StatiQuery.Open("SELECT CodiceStato FROM StatiEsteri WHERE ID=" & IDStato & "", BaseJalvevio, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
         If Not StatiQuery.EOF Then
             CodiceStato_da_IDStato = StatiQuery.Fields("CodiceStato").Value
         End If
@@ -1391,7 +1391,7 @@ errCodiceStato_da_IDStato:
 
         CodiceIVADaconsiderare = True
 
-        IVAQuery.Open("SELECT Tipo From CodiciIVA WHERE CodiceIVA='" & SqlTesto(CIVA) & "'", BaseJalvevio, 1, 1)
+        IVAQuery.Open("SELECT Tipo From CodiciIVA WHERE CodiceIVA='" & SqlTesto(CIVA) & "'", BaseJalvevio, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
         If Not IVAQuery.EOF Then
             If Not IsDBNull(IVAQuery.Fields("Tipo").Value) Then
                 If IVAQuery.Fields("Tipo").Value = "Escluso" Then

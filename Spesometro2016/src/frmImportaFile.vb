@@ -353,7 +353,7 @@ Public Class frmImportaFile
 
                                             ' The whole table is opened, with a keyset cursor and
                                             ' optimistic lock, only to append one row.
-                                            rs.Open("SELECT * FROM AB_FRONTESPIZIO", Base, 1, 3)
+                                            rs.Open("SELECT * FROM AB_FRONTESPIZIO", Base, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic)
                                             rs.AddNew()
                                             rs("CodiceAna").Value = CodAnaAzienda
                                             ' An annual cover page stores ANNO as a number and an
@@ -494,7 +494,7 @@ Public Class frmImportaFile
                                         Case "E"
                                             ' The totals go into the cover page saved by this
                                             ' file's B record.
-                                            rs.Open("SELECT * FROM AB_FRONTESPIZIO WHERE ID=" & IdFile & "", Base, 1, 3)
+                                            rs.Open("SELECT * FROM AB_FRONTESPIZIO WHERE ID=" & IdFile & "", Base, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic)
 
                                             If Not rs.EOF Then
                                                 ' Field k starts at column 90 + (k - 1) * 24. Field
@@ -1212,7 +1212,7 @@ Public Class frmImportaFile
         NumeroRecordAperti = 0
         ' The keyset cursor lets RecordCount be read, and the same recordset then takes the new
         ' row.
-        rs.Open("SELECT * FROM FA WHERE ID=" & ID & "", Base, 1, 2)
+        rs.Open("SELECT * FROM FA WHERE ID=" & ID & "", Base, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockPessimistic)
 
         If Not rs.EOF Then
             ' Moving to the last row and back makes sure every row has been fetched before
@@ -1281,7 +1281,7 @@ errScrivi:
         Dim rs As New Recordset
         Dim NumeroRecordAperti As Long
         NumeroRecordAperti = 0
-        rs.Open("SELECT * FROM SA WHERE ID=" & ID & "", Base, 1, 2)
+        rs.Open("SELECT * FROM SA WHERE ID=" & ID & "", Base, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockPessimistic)
 
         If Not rs.EOF Then
             rs.MoveLast()
@@ -1332,7 +1332,7 @@ errScrivi:
         Dim rs As New Recordset
         Dim NumeroRecordAperti As Long
         NumeroRecordAperti = 0
-        rs.Open("SELECT * FROM BL WHERE ID=" & ID & "", Base, 1, 2)
+        rs.Open("SELECT * FROM BL WHERE ID=" & ID & "", Base, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockPessimistic)
 
         If Not rs.EOF Then
             rs.MoveLast()
@@ -1404,7 +1404,7 @@ errScrivi:
         Dim rs As New Recordset
         Dim NumeroRecordAperti As Long
         NumeroRecordAperti = 0
-        rs.Open("SELECT * FROM FE WHERE ID=" & ID & "", Base, 1, 2)
+        rs.Open("SELECT * FROM FE WHERE ID=" & ID & "", Base, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockPessimistic)
 
         If Not rs.EOF Then
             rs.MoveLast()
@@ -1464,7 +1464,7 @@ errScrivi:
         Dim rs As New Recordset
         Dim NumeroRecordAperti As Long
         NumeroRecordAperti = 0
-        rs.Open("SELECT * FROM NE WHERE ID=" & ID & "", Base, 1, 2)
+        rs.Open("SELECT * FROM NE WHERE ID=" & ID & "", Base, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockPessimistic)
 
         If Not rs.EOF Then
             rs.MoveLast()
@@ -1519,7 +1519,7 @@ errScrivi:
         Dim rs As New Recordset
         Dim NumeroRecordAperti As Long
         NumeroRecordAperti = 0
-        rs.Open("SELECT * FROM DF WHERE ID=" & ID & "", Base, 1, 2)
+        rs.Open("SELECT * FROM DF WHERE ID=" & ID & "", Base, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockPessimistic)
 
         If Not rs.EOF Then
             rs.MoveLast()
@@ -1568,7 +1568,7 @@ errScrivi:
         Dim rs As New Recordset
         Dim NumeroRecordAperti As Long
         NumeroRecordAperti = 0
-        rs.Open("SELECT * FROM FR WHERE ID=" & ID & "", Base, 1, 2)
+        rs.Open("SELECT * FROM FR WHERE ID=" & ID & "", Base, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockPessimistic)
 
         If Not rs.EOF Then
             rs.MoveLast()
@@ -1627,7 +1627,7 @@ errScrivi:
         Dim rs As New Recordset
         Dim NumeroRecordAperti As Long
         NumeroRecordAperti = 0
-        rs.Open("SELECT * FROM NR WHERE ID=" & ID & "", Base, 1, 2)
+        rs.Open("SELECT * FROM NR WHERE ID=" & ID & "", Base, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockPessimistic)
 
         If Not rs.EOF Then
             rs.MoveLast()
@@ -1680,7 +1680,7 @@ errScrivi:
         Dim rs As New Recordset
         Dim NumeroRecordAperti As Long
         NumeroRecordAperti = 0
-        rs.Open("SELECT * FROM FN WHERE ID=" & ID & "", Base, 1, 2)
+        rs.Open("SELECT * FROM FN WHERE ID=" & ID & "", Base, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockPessimistic)
 
         If Not rs.EOF Then
             rs.MoveLast()
@@ -1741,7 +1741,7 @@ errScrivi:
         Dim rs As New Recordset
         Dim NumeroRecordAperti As Long
         NumeroRecordAperti = 0
-        rs.Open("SELECT * FROM TU WHERE ID=" & ID & "", Base, 1, 2)
+        rs.Open("SELECT * FROM TU WHERE ID=" & ID & "", Base, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockPessimistic)
 
         If Not rs.EOF Then
             rs.MoveLast()
@@ -1801,7 +1801,7 @@ errScrivi:
         Dim rs As New Recordset
         Dim NumeroRecordAperti As Long
         NumeroRecordAperti = 0
-        rs.Open("SELECT * FROM SE WHERE ID=" & ID & "", Base, 1, 2)
+        rs.Open("SELECT * FROM SE WHERE ID=" & ID & "", Base, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockPessimistic)
 
         If Not rs.EOF Then
             rs.MoveLast()
@@ -1912,7 +1912,7 @@ errScrivi:
         Dim ID As Long
         ' Single quotes are doubled, so a value containing an apostrophe still forms a valid
         ' literal.
-        rsC.Open("SELECT ID FROM AB_FRONTESPIZIO WHERE CodiceAna='" & Replace(CodiceAna, "'", "''") & "' AND ANNO='" & Replace(AnnoDaCancellare, "'", "''") & "' AND TIPO_DATI='" & Replace(TipoDatiDaCancellare, "'", "''") & "'", Base, 1, 1)
+        rsC.Open("SELECT ID FROM AB_FRONTESPIZIO WHERE CodiceAna='" & Replace(CodiceAna, "'", "''") & "' AND ANNO='" & Replace(AnnoDaCancellare, "'", "''") & "' AND TIPO_DATI='" & Replace(TipoDatiDaCancellare, "'", "''") & "'", Base, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
         If Not rsC.EOF Then
             ID = rsC("ID").Value
             rsC.Close()
@@ -1946,7 +1946,7 @@ errScrivi:
 
         Dim rsC As New Recordset
         Dim ID As Long
-        rsC.Open("SELECT ID FROM AB_FRONTESPIZIO WHERE CodiceAna='" & Replace(CodiceAna, "'", "''") & "' AND ANNO='" & Replace(AnnoDaCancellare, "'", "''") & "' AND Mese='" & Replace(PeridoDaCancellare, "'", "''") & "' AND TIPO_DATI='" & Replace(TipoDatiDaCancellare, "'", "''") & "'", Base, 1, 1)
+        rsC.Open("SELECT ID FROM AB_FRONTESPIZIO WHERE CodiceAna='" & Replace(CodiceAna, "'", "''") & "' AND ANNO='" & Replace(AnnoDaCancellare, "'", "''") & "' AND Mese='" & Replace(PeridoDaCancellare, "'", "''") & "' AND TIPO_DATI='" & Replace(TipoDatiDaCancellare, "'", "''") & "'", Base, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
         If Not rsC.EOF Then
             ID = rsC("ID").Value
             rsC.Close()

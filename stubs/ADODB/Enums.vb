@@ -12,6 +12,7 @@ Namespace ADODB
     Public Enum LockTypeEnum
         adLockUnspecified = -1
         adLockReadOnly = 1
+        adLockPessimistic = 2
         adLockOptimistic = 3
     End Enum
 
