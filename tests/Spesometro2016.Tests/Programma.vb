@@ -34,7 +34,7 @@ Public Class Programma
             Finestra.Dispose()
         Next
         Spesometro2016.basModulo.Base.Close()
-        SaveSetting("Spesometro2016", "Costanti", "Connessione", Vecchia)
+        If Vecchia = "" Then DeleteSetting("Spesometro2016", "Costanti", "Connessione") Else SaveSetting("Spesometro2016", "Costanti", "Connessione", Vecchia)
         Try
             IO.Directory.Delete(Cartella, True)
         Catch
