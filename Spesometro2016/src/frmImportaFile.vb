@@ -134,6 +134,19 @@ Public Class frmImportaFile
                 Me.Refresh()
                 Me.Cursor = Cursors.WaitCursor
                 Me.Enabled = False
+                ' The section collections and counters belong to the form: an import that stopped
+                ' midway leaves its entries there, so each import starts them empty.
+                NquadroFA.Clear() : keyNquadroFA = 0
+                NquadroSA.Clear() : keyNquadroSA = 0
+                NquadroBL.Clear() : keyNquadroBL = 0
+                NquadroFE.Clear() : keyNquadroFE = 0
+                NquadroNE.Clear() : keyNquadroNE = 0
+                NquadroDF.Clear() : keyNquadroDF = 0
+                NquadroFR.Clear() : keyNquadroFR = 0
+                NquadroNR.Clear() : keyNquadroNR = 0
+                NquadroFN.Clear() : keyNquadroFN = 0
+                NquadroTU.Clear() : keyNquadroTU = 0
+                NquadroSE.Clear() : keyNquadroSE = 0
 
                 'controlla stream  
                 SecondoRecord = ""
@@ -1153,8 +1166,7 @@ Public Class frmImportaFile
 
                         Me.Cursor = Cursors.Default
                         Me.Enabled = True
-                        ' The form closes after every completed import. The section collections
-                        ' and counters belong to the form and are not reset inside Importa.
+                        ' The form closes after every completed import.
                         Me.Close()
 
                     End Using
