@@ -23,6 +23,9 @@ Partial Public Class frmModello
         ' and other messages run, so disabling keeps the user from editing the grids or starting a
         ' second save midway.
         Me.Enabled = False
+        ' The cover and the sections are written as one: stored rows are deleted before the new
+        ' ones go in, so a save that stops midway must leave the stored return as it was.
+        basModulo.Base.BeginTrans()
 
         ' An empty lblID means the cover has never been saved. The whole table is opened only so
         ' that AddNew can append to it.
@@ -865,6 +868,7 @@ Partial Public Class frmModello
 
         End If
 
+        basModulo.Base.CommitTrans()
         ' The formal check is offered only after the cover and all sections are stored, so it runs
         ' on the saved data. The form is still disabled and the progress bar still visible while
         ' it runs.
@@ -884,8 +888,8 @@ Partial Public Class frmModello
         Exit Sub
 
 ERR_Salva:
-        ' A result of "N" from GestioneERRORE skips Resume Next, and the Sub ends at End Sub. Any
-        ' other result continues with the next statement.
+        ' A result of "N" from GestioneERRORE skips Resume Next, undoes what this save wrote, and
+        ' the Sub ends at End Sub. Any other result continues with the next statement.
         If GestioneERRORE(Err.Number, Err.Description, Me.Text & " Salva", False) <> "N" Then
             Resume Next
         Else
@@ -893,6 +897,7 @@ ERR_Salva:
                 If rec.EditMode <> ADODB.EditModeEnum.adEditNone Then rec.CancelUpdate()
                 rec.Close()
             End If
+            basModulo.Base.RollbackTrans()
             Me.Cursor = Cursors.Default
             Me.Enabled = True
             stbPanelLeftTempo.Visible = False

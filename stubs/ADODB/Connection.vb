@@ -47,6 +47,22 @@ Namespace ADODB
         End Sub
 
         ''' <summary>
+        ''' A transaction: what is written after BeginTrans is kept by CommitTrans and undone by
+        ''' RollbackTrans (or by the program ending first).
+        ''' </summary>
+        Public Sub BeginTrans()
+            Execute("BEGIN TRANSACTION")
+        End Sub
+
+        Public Sub CommitTrans()
+            Execute("COMMIT")
+        End Sub
+
+        Public Sub RollbackTrans()
+            Execute("ROLLBACK")
+        End Sub
+
+        ''' <summary>
         ''' Runs a statement, or a whole script of them. A SELECT gives its rows as an open Recordset;
         ''' anything else gives a closed one.
         ''' </summary>

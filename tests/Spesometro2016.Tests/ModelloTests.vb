@@ -255,6 +255,20 @@ Public Class ModelloTests
             Programma.Comando(Modello, "cmdElimina")
             Assert.Equal(1, Modello.rptcFE.RowCount)
             Assert.Equal({"0", "1"}, {Modello.lblFE004_1.Text, Modello.lblFE004_2.Text})
+            ' Saved; then a save stopped midway (the table refuses the row): while it asks what to do,
+            ' the file still holds the stored row, so ending the program there loses nothing.
+            p.Risposta(DialogResult.No)
+            Programma.Comando(Modello, "cmdSalva")
+            Spesometro2016.basModulo.Base.Execute("CREATE TRIGGER Rifiuta BEFORE INSERT ON FE BEGIN SELECT RAISE(ABORT, 'disco pieno'); END")
+            Dim Altra As New ADODB.Connection
+            Altra.Open(Spesometro2016.basModulo.Base.ConnectionString)
+            Dim Rimasti As New List(Of Object)
+            p.AlMessaggio = Sub(t) If t.Contains("disco pieno") Then Rimasti.Add(Altra.Execute("SELECT COUNT(*) FROM FE").Fields(0).Value)
+            p.Risposta(DialogResult.Yes, DialogResult.No)
+            Programma.Comando(Modello, "cmdSalva")
+            Altra.Close()
+            Spesometro2016.basModulo.Base.Execute("DROP TRIGGER Rifiuta")
+            Assert.Equal({1L}, Rimasti.Select(Function(n) CLng(n)))
             p.Risposta(DialogResult.No)
             Programma.Comando(Modello, "cmdEliminaQuadro")
             Assert.Equal(1, Modello.rptcFE.RowCount)

@@ -13,6 +13,8 @@ Public Class Programma
     Private ReadOnly Gestite As New HashSet(Of Form)
     Private ReadOnly Timer As New Timer With {.Interval = 50}
     Private ReadOnly Vecchia As String = GetSetting("Spesometro2016", "Costanti", "Connessione", "")
+    ''' <summary>Run with the text of each message box as it shows, before it is answered.</summary>
+    Public AlMessaggio As Action(Of String)
 
     Public Sub New()
         IO.Directory.CreateDirectory(Cartella)
@@ -79,6 +81,7 @@ Public Class Programma
             If Finestra.GetType().Name = "MessageBoxForm" Then
                 Gestite.Add(Finestra)
                 Messaggi.Add(CStr(Campo(Finestra, Finestra.GetType(), "msgbox_text")))
+                If AlMessaggio IsNot Nothing Then AlMessaggio(Messaggi.Last())
                 Dim Pulsanti As List(Of Button) = Finestra.Controls.OfType(Of Button)().ToList()
                 Dim Esito As DialogResult = If(Risposte.Count > 0, Risposte.Dequeue(), DialogResult.OK)
                 Dim Pulsante As Button = If(Pulsanti.FirstOrDefault(Function(b) b.Text.Replace("&", "") = Esito.ToString()), Pulsanti.First())
